@@ -1,0 +1,44 @@
+Public Class frmEmail
+#Region "Properties"
+    Public Property Caption() As String
+        Get
+            Return lblCaption.Text
+        End Get
+        Set(ByVal value As String)
+            lblCaption.Text = value
+        End Set
+    End Property
+
+    Public Property TenderMode As modDeclarations.TenderModeEnum
+#End Region
+
+    ''' <summary>
+    ''' The text is returned as typed, so it may be empty.
+    ''' </summary>
+    Public ReadOnly Property EMailAddress As String
+        Get
+            Return txtEMail.Text
+        End Get
+    End Property
+
+    Private Sub frmEmail_Load(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
+        ' Earning points keeps the designer colour, RGB 251,224,134 (&HFFFBE086). Other tender
+        ' modes get the second colour. The FF alpha keeps both opaque.
+        If (TenderMode = modDeclarations.TenderModeEnum.EarnPoints) Then
+            BackColor = Color.FromArgb(&HFFFBE086)
+        Else
+            BackColor = Color.FromArgb(&HFF4FC0BE)
+        End If
+    End Sub
+
+    Private Sub abCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles abCancel.Click
+        Me.DialogResult = DialogResult.Cancel
+        Me.Close()
+    End Sub
+
+    Private Sub abAccept_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles abAccept.Click
+        Me.DialogResult = DialogResult.OK
+        Me.Close()
+    End Sub
+
+End Class
