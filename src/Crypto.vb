@@ -70,7 +70,7 @@ Public Class Crypto
         Dim hash As System.Security.Cryptography.SHA256 = System.Security.Cryptography.SHA256.Create()
         Dim utf8 As UTF8Encoding = New UTF8Encoding(False)
         Dim strBytes() As Byte = utf8.GetBytes(strPlainText)
-        Dim hashBytes() As Byte = hash.TransformFinalBlock(strBytes, 0, strBytes.Length)
+        Dim hashBytes() As Byte = hash.ComputeHash(strBytes)
 
         Return Convert.ToBase64String(hashBytes)
     End Function

@@ -92,6 +92,7 @@ Public Class LAWebService
         Do
             ' Get all the paged results.
             alOrders = New List(Of MerchantGetOrdersOrdersResponse)
+            intPage = 0
             ' This is a post-tested loop, so page 1 is always fetched, even when total_pages
             ' is 0.
             Do
@@ -139,6 +140,7 @@ Public Class LAWebService
         Do
             ' Get all the paged results.
             intCount = 0
+            intPage = 0
             Do
                 intPage += 1
                 dicParams("page") = intPage.ToString

@@ -58,7 +58,7 @@ Public Class RawPrint
                 If Not StartPagePrinter(m_ipHPrinter) Then
                     ' The error code is read before EndDocPrinter and ClosePrinter because
                     ' those calls can replace the last error.
-                    errorCode = Marshal.GetLastWin32Error()
+                    errorCode = Marshal.GetHRForLastWin32Error()
                     ' The document was started, so it must be ended before the handle is
                     ' closed.
                     EndDocPrinter(m_ipHPrinter)
@@ -66,14 +66,14 @@ Public Class RawPrint
                     Marshal.ThrowExceptionForHR(errorCode)
                 End If
             Else
-                errorCode = Marshal.GetLastWin32Error()
+                errorCode = Marshal.GetHRForLastWin32Error()
                 ' StartDocPrinter failed, so only the printer handle is open and needs
                 ' closing.
                 ClosePrinter(m_ipHPrinter)
                 Marshal.ThrowExceptionForHR(errorCode)
             End If
         Else
-            errorCode = Marshal.GetLastWin32Error()
+            errorCode = Marshal.GetHRForLastWin32Error()
             Marshal.ThrowExceptionForHR(errorCode)
         End If
     End Sub
@@ -91,7 +91,7 @@ Public Class RawPrint
     Private Sub WriteBytes(ByVal abytData As Byte())
         ' Allocate memory
         Dim ip As IntPtr = Marshal.AllocCoTaskMem(abytData.Length)
-        If ip = IntPtr.Zero Then Marshal.ThrowExceptionForHR(Marshal.GetLastWin32Error())
+        If ip = IntPtr.Zero Then Marshal.ThrowExceptionForHR(Marshal.GetHRForLastWin32Error())
         ' Copy the array of data into unmanaged space
         Marshal.Copy(abytData, 0, ip, abytData.Length)
         Dim bSuccess As Boolean
@@ -101,7 +101,7 @@ Public Class RawPrint
         bSuccess = WritePrinter(m_ipHPrinter, ip, abytData.Length, dwWritten)
         ' Free memory
         Marshal.FreeCoTaskMem(ip)
-        If Not bSuccess Then Marshal.ThrowExceptionForHR(Marshal.GetLastWin32Error())
+        If Not bSuccess Then Marshal.ThrowExceptionForHR(Marshal.GetHRForLastWin32Error())
     End Sub
 
     '=========================================================================

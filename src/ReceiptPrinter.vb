@@ -508,12 +508,12 @@ Public Class ReceiptPrinter
   End Sub
 
   ''' <summary>
-  ''' The cut amount comes from the direct-print setting DirectPrintCutDots.
+  ''' The cut amount comes from the raw-print setting RawPrintCutDots.
   ''' </summary>
   Public Shared Sub PrintBitmapRaw(rpdwDevice As ReceiptPrinterDeviceRaw, bBitmap As Bitmap)
     Using rp As New RawPrint(rpdwDevice.Name)
       rp.PrintImage(bBitmap)
-      rp.CutPaper(Settings.DirectPrintCutDots)
+      rp.CutPaper(Settings.RawPrintCutDots)
     End Using
   End Sub
 
@@ -611,12 +611,11 @@ Public Class ReceiptPrinter
 
   Private Shared Sub PrintRaw(ByVal rpdwDevice As ReceiptPrinterDeviceRaw, ByVal strToken As String, ByVal tmeTenderMode As TenderModeEnum, ByVal decTender As Decimal, ByVal decPoints As Decimal)
     Using rp As New RawPrint(rpdwDevice.Name)
-      ' The width comes from RawPrintWidthDots, while the cut below uses DirectPrintCutDots.
       Using bBitmap As Bitmap = ReceiptFormat.RenderReceptBitmap(Settings.RawPrintWidthDots, strToken, tmeTenderMode, decTender, decPoints, False)
         rp.PrintImage(bBitmap)
       End Using
 
-      rp.CutPaper(Settings.DirectPrintCutDots)
+      rp.CutPaper(Settings.RawPrintCutDots)
     End Using
   End Sub
 

@@ -48,6 +48,10 @@ Public Class frmAccountSelect
 
     End Sub
 
+    Private Sub abCancel_Click(sender As Object, e As EventArgs) Handles abCancel.Click
+        DialogResult = Windows.Forms.DialogResult.Cancel
+    End Sub
+
     Private Sub AddAccount(acControl As AccountControl)
 
         ' Room for the vertical scroll bar is reserved up front so two columns still fit once

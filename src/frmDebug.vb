@@ -188,7 +188,7 @@ Public Class frmDebug
         New XDocument(New XElement("Voucher",
                             New XElement("Token", moorOrder.token),
                             New XElement("MoneySpent", moorOrder.amount),
-                            New XElement("PointsEarned", moorOrder.customer_earned),
+                            New XElement("PointsEarned", moorOrder.points_earned),
                             New XElement("PointsSpent", moorOrder.customer_paid),
                             New XElement("Link", strLink))))
 

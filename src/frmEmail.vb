@@ -36,7 +36,7 @@ Public Class frmEmail
         Me.Close()
     End Sub
 
-    Private Sub abAccept_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles abAccept.Click
+    Private Sub abAccept_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles abAccept.Click, kKeyboard.EnterPressed
         Me.DialogResult = DialogResult.OK
         Me.Close()
     End Sub

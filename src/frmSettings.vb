@@ -219,7 +219,7 @@ Public Class frmSettings
             Return
         End If
         If String.IsNullOrEmpty(txtEmailUsername.Text) Then
-            MsgBox("E-Mail Server is empty. Please enter your SMTP username.", MsgBoxStyle.Exclamation, "E-Mail Test")
+            MsgBox("E-Mail Username is empty. Please enter your SMTP username.", MsgBoxStyle.Exclamation, "E-Mail Test")
             Return
         End If
         If String.IsNullOrEmpty(txtEmailPassword.Text) Then
@@ -293,7 +293,7 @@ Public Class frmSettings
             ' appear as several device types. If nothing matches, the selection left by data
             ' binding stays.
             For Each rpd As ReceiptPrinter.ReceiptPrinterDevice In CType(cbPrinter.DataSource, List(Of ReceiptPrinter.ReceiptPrinterDevice))
-                If pPrinter.GetType() Is rpd.GetType() AndAlso rpd.Name = Settings.PrinterName Then
+                If pPrinter.GetType() Is rpd.GetType() AndAlso rpd.Name = pPrinter.Name Then
                     cbPrinter.SelectedItem = rpd
                     Exit For
                 End If

@@ -53,6 +53,7 @@ Public Module modMain
             If Settings.Accounts.Count > 0 Then
                 Using ftForm As New frmTender(apParams.TenderAmount)
                     ftForm.TenderMode = apParams.TenderMode
+                    ftForm.Account = Settings.Accounts(0)
                     System.Windows.Forms.Application.Run(ftForm)
                 End Using
             End If

@@ -14,3 +14,78 @@ Public Module TestSupport
     End Sub
 
 End Module
+
+''' <summary>
+''' Drives the program's forms as a user does: clicks on controls, and answers to the modal windows
+''' they open.
+''' </summary>
+Public Module Ui
+
+    ''' <summary>
+    ''' Raises the control's own Click, as a mouse click on it does. A disabled control cannot be
+    ''' clicked.
+    ''' </summary>
+    Public Sub ClickOn(cControl As Control)
+        Assert.True(cControl.Enabled, cControl.Name & " is disabled")
+        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(cControl, New Object() {EventArgs.Empty})
+    End Sub
+
+    Public Function Find(Of T As Control)(cParent As Control, strName As String) As T
+        Return DirectCast(cParent.Controls.Find(strName, True).First(), T)
+    End Function
+
+    ''' <summary>
+    ''' The text a window shows: a message box's message, else its title.
+    ''' </summary>
+    Public Function TextOf(fForm As Form) As String
+        Dim fiText As Reflection.FieldInfo = fForm.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+        Return If(fiText Is Nothing, fForm.Text, CStr(fiText.GetValue(fForm)))
+    End Function
+
+    ''' <summary>
+    ''' Runs aAction on this thread; each modal window that opens meanwhile is handed once to
+    ''' aAnswer, which answers it (e.g. by setting its DialogResult). A window still open after
+    ''' intSeconds is closed with Abort, so a window that ignores its answer fails the test instead
+    ''' of hanging it. Returns the texts of the windows answered, in order.
+    ''' </summary>
+    Public Function Answering(aAction As Action, aAnswer As Action(Of Form), Optional intSeconds As Integer = 30) As List(Of String)
+        Dim lTexts As New List(Of String)
+        Dim hsSeen As New HashSet(Of Form)
+        Dim dtEnd As DateTime = DateTime.Now.AddSeconds(intSeconds)
+        Using tTimer As New Timer With {.Interval = 50}
+            AddHandler tTimer.Tick, Sub()
+                                        For Each fOpen As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                            If fOpen.Modal AndAlso fOpen.Visible AndAlso hsSeen.Add(fOpen) Then
+                                                lTexts.Add(TextOf(fOpen))
+                                                aAnswer(fOpen)
+                                            ElseIf fOpen.Modal AndAlso fOpen.Visible AndAlso DateTime.Now > dtEnd Then
+                                                fOpen.DialogResult = DialogResult.Abort
+                                            End If
+                                        Next
+                                    End Sub
+            tTimer.Start()
+            aAction()
+        End Using
+        Return lTexts
+    End Function
+
+    ''' <summary>
+    ''' Answers each modal window with the same result.
+    ''' </summary>
+    Public Function Answering(aAction As Action, drResult As DialogResult) As List(Of String)
+        Return Answering(aAction, Sub(f) f.DialogResult = drResult)
+    End Function
+
+    ''' <summary>
+    ''' Pumps the message loop until fDone is True or the seconds run out.
+    ''' </summary>
+    Public Function WaitFor(fDone As Func(Of Boolean), Optional intSeconds As Integer = 20) As Boolean
+        Dim dtEnd As DateTime = DateTime.Now.AddSeconds(intSeconds)
+        While Not fDone() AndAlso DateTime.Now < dtEnd
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        End While
+        Return fDone()
+    End Function
+
+End Module
