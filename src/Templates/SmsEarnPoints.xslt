@@ -1,0 +1,5 @@
+<?xml version="1.0" encoding="utf-8"?>
+<xsl:stylesheet version="1.0" xmlns:xsl="http://www.w3.org/1999/XSL/Transform">
+  <xsl:output method="text" encoding="utf-8" />
+  <xsl:template match="/Voucher">You earned <xsl:value-of select="PointsEarned" /> points. Collect them at <xsl:value-of select="Link" /></xsl:template>
+</xsl:stylesheet>
