@@ -1,0 +1,91 @@
+Imports System.Drawing
+Imports Microsoft.PointOfService
+Imports ZXing
+
+' The raw-printer tests need cupsd with the README's "Raw" queue on /tmp/rennovel-raw.bin
+' (.ci/run sets it up).
+<Collection("Program")>
+Public Class PrintingTests
+
+    Private Const RAW_QUEUE As String = "Raw"
+    Private Const RAW_FILE As String = "/tmp/rennovel-raw.bin"
+
+    Private Shared Function Journal() As String()
+        Return File.ReadAllLines(Path.Combine(PosPrinter.Folder, "journal.txt"))
+    End Function
+
+    Private Shared Function HalfBlackBitmap(intWidth As Integer, intHeight As Integer) As Bitmap
+        Dim bmp As New Bitmap(intWidth, intHeight)
+        Using g As Graphics = Graphics.FromImage(bmp)
+            g.Clear(Color.White)
+            g.FillRectangle(Brushes.Black, 0, 0, intWidth \ 2, intHeight)
+        End Using
+        Return bmp
+    End Function
+
+    <Fact>
+    Public Sub BitmapPrintsOnOposAtTheLineWidthThenCuts()
+        TestSupport.ResetSettings()
+        If Directory.Exists(PosPrinter.Folder) Then Directory.Delete(PosPrinter.Folder, True)
+        Dim rpdPrinter As ReceiptPrinter.ReceiptPrinterDevice = ReceiptPrinter.GetPrinter(PosPrinter.DeviceName, PrinterType.Opos)
+        Assert.Equal(512, ReceiptPrinter.GetPrinterWidthPixels(rpdPrinter))
+        Using bmp As Bitmap = HalfBlackBitmap(256, 100)
+            ReceiptPrinter.PrintBitmap(rpdPrinter, bmp)
+        End Using
+        Dim astrJournal As String() = Journal()
+        Assert.StartsWith("BITMAP ", astrJournal(0))
+        Assert.Equal("CUT 95", astrJournal.Last())
+        Using bmpKept As New Bitmap(Path.Combine(PosPrinter.Folder, astrJournal(0).Split(" "c)(1)))
+            Assert.Equal(512, bmpKept.Width)
+            Assert.Equal(200, bmpKept.Height)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub UserReceiptTemplateRendersAndPrintsOnOpos()
+        TestSupport.ResetSettings()
+        Dim strTemplate As String = Path.Combine(clsSettings.SettingsFolder, "Templates", "ReceiptEarnPoints.xml")
+        Directory.CreateDirectory(Path.GetDirectoryName(strTemplate))
+        File.WriteAllText(strTemplate, "<Receipt><text align=""center"" size=""2"">Thank you</text>" &
+                                       "<box><text>Spent <value source=""dollars"" format=""0.00"" /></text><text>Earned <value source=""points"" format=""0"" /> points</text></box>" &
+                                       "<qrcode width=""0.6"" align=""center"" /></Receipt>")
+        Try
+            Using bmpReceipt As Bitmap = ReceiptFormat.RenderReceptBitmap(384, "RECEIPT-TOKEN", TenderModeEnum.EarnPoints, 12.5D, 125D, False)
+                Assert.Equal(384, bmpReceipt.Width)
+                Assert.True(bmpReceipt.Height > 230, "the text, the box and the QR code")
+                Assert.Equal("RECEIPT-TOKEN", New BarcodeReader().Decode(bmpReceipt).Text)
+            End Using
+            If Directory.Exists(PosPrinter.Folder) Then Directory.Delete(PosPrinter.Folder, True)
+            ReceiptPrinter.PrintVoucher(ReceiptPrinter.GetPrinter(PosPrinter.DeviceName, PrinterType.Opos), "RECEIPT-TOKEN", TenderModeEnum.EarnPoints, 12.5D, 125D)
+            Using bmpKept As New Bitmap(Path.Combine(PosPrinter.Folder, Journal()(0).Split(" "c)(1)))
+                Assert.Equal("RECEIPT-TOKEN", New BarcodeReader().Decode(bmpKept).Text)
+            End Using
+            Assert.Equal("CUT 95", Journal().Last())
+        Finally
+            File.Delete(strTemplate)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub RawPrinterGetsEscPosRasterAndTheRawCut()
+        TestSupport.ResetSettings()
+        Settings.RawPrintCutDots = 33
+        Settings.DirectPrintCutDots = 48
+        File.WriteAllBytes(RAW_FILE, New Byte() {})
+        Dim rpdPrinter As ReceiptPrinter.ReceiptPrinterDevice = ReceiptPrinter.GetPrinter(RAW_QUEUE, PrinterType.Raw)
+        Assert.NotNull(rpdPrinter)
+        Using bmp As Bitmap = HalfBlackBitmap(16, 2)
+            ReceiptPrinter.PrintBitmap(rpdPrinter, bmp)
+        End Using
+        Assert.True(Ui.WaitFor(Function() New FileInfo(RAW_FILE).Length > 0, 10), "the job reached the queue's file")
+        Assert.Equal(New Byte() {29, 118, &H30, 0, 2, 0, 2, 0, &HFF, 0, &HFF, 0, 29, 86, &H41, 33}, File.ReadAllBytes(RAW_FILE))
+    End Sub
+
+    <Fact>
+    Public Sub RawJobToAnUnknownPrinterRaises()
+        Using bmp As Bitmap = HalfBlackBitmap(16, 2)
+            Assert.ThrowsAny(Of Exception)(Sub() ReceiptPrinter.PrintBitmapRaw(New ReceiptPrinter.ReceiptPrinterDeviceRaw("NoSuchPrinter"), bmp, 10))
+        End Using
+    End Sub
+
+End Class
