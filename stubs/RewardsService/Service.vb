@@ -118,8 +118,9 @@ Public Class Service
     End Function
 
     ''' <summary>
-    ''' A counter order earns the customer amount × multiplier points, paid from the store's
-    ''' balance (not below 0); a loyalty order has the customer pay amount × multiplier points.
+    ''' A counter order earns the customer amount × multiplier points (whole points), paid from
+    ''' the store's balance (not below 0); a loyalty order has the customer pay amount × multiplier
+    ''' points.
     ''' </summary>
     Private Function CreateOrder(joOrder As JObject) As Response
         Dim decAmount As Decimal = CDec(joOrder("amount"))
@@ -127,18 +128,18 @@ Public Class Service
         If decAmount <= 0 OrElse (strType <> "counter" AndAlso strType <> "loyalty") Then
             Return Errors(422, "invalid_order", "Invalid amount or order type.")
         End If
-        Dim decPoints As Decimal = decAmount * m_decMultiplier
+        Dim lngPoints As Long = CLng(Math.Round(decAmount * m_decMultiplier))
         Dim dtNow As DateTime = DateTime.UtcNow
         Dim intId As Integer = m_lOrders.Count + 1
         Dim joNew As New JObject From {
             {"id", intId}, {"token", Guid.NewGuid().ToString("N").ToUpperInvariant()}, {"state", "pending"},
             {"amount", decAmount.ToString("0.00", Globalization.CultureInfo.InvariantCulture)},
-            {"points_earned", If(strType = "counter", decPoints, 0D)}, {"customer_points", "0"}, {"customer_earned", "0"},
-            {"customer_paid", If(strType = "loyalty", decPoints, 0D)}, {"merchant_earned", 0D}, {"merchant_paid", 0D},
+            {"points_earned", If(strType = "counter", lngPoints, 0L)}, {"customer_points", "0"}, {"customer_earned", "0"},
+            {"customer_paid", If(strType = "loyalty", lngPoints, 0L)}, {"merchant_earned", 0D}, {"merchant_paid", 0D},
             {"merchant_points", 0D}, {"transaction_fee", 0D}, {"created_at", dtNow}, {"updated_at", dtNow},
             {"order_type", strType}, {"refund_id", Nothing}, {"customer", Nothing}, {"order_products", New JArray}}
         If strType = "counter" Then
-            Dim decPaid As Decimal = Math.Min(decPoints, m_decBalance)
+            Dim decPaid As Decimal = Math.Min(lngPoints, m_decBalance)
             m_decBalance -= decPaid
             m_dicPaidByStore(intId) = decPaid
         End If

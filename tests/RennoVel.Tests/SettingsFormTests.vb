@@ -32,4 +32,108 @@ Public Class SettingsFormTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub OkSavesTheChangesAndTheHashedPasswordWhileCancelDoesNot()
+        TestSupport.ResetSettings()
+        Settings.SaveSettings()
+        Using fSettings As New frmSettings
+            fSettings.Show()
+            fSettings.txtEmailServer.Text = "cancelled.example"
+            Ui.ClickOn(Ui.Find(Of Button)(fSettings, "butCancel"))
+        End Using
+        Assert.DoesNotContain("cancelled.example", File.ReadAllText(clsSettings.SettingsFile))
+
+        Using fSettings As New frmSettings
+            fSettings.Show()
+            fSettings.txtEmailServer.Text = "smtp.example"
+            fSettings.cbAdminPassRequired.Checked = True
+            fSettings.txtAdminPassword1.Text = "letmein"
+            fSettings.txtAdminPassword2.Text = "letmein"
+            Ui.ClickOn(Ui.Find(Of Button)(fSettings, "butOk"))
+        End Using
+        Dim strXml As String = File.ReadAllText(clsSettings.SettingsFile)
+        Assert.Contains("<EmailServer>smtp.example</EmailServer>", strXml)
+        Assert.Contains("<AdministratorPasswordHash>" & Crypto.SHA256("letmein") & "</AdministratorPasswordHash>", strXml)
+        Assert.DoesNotContain("letmein", strXml)
+    End Sub
+
+    <Fact>
+    Public Sub SettingsOpenFromTheButtonOnlyWithTheAdministratorPassword()
+        TestSupport.ResetSettings()
+        Settings.AdministratorPasswordRequired = True
+        Settings.AdministratorPasswordHash = Crypto.SHA256("letmein")
+        Screens.WithButton(
+            Sub(b)
+                Dim mnuSettings As ToolStripMenuItem = Ui.Field(Of ToolStripMenuItem)(b, "mnuSettings")
+                Ui.Answering(Sub() mnuSettings.PerformClick(), Sub(f) Ui.ClickOn(DirectCast(f, frmPassword).btnCancel))
+                Assert.Empty(Screens.OpenForms(Of frmSettings))
+
+                Dim lTexts As List(Of String) = Ui.Answering(
+                    Sub() mnuSettings.PerformClick(),
+                    Sub(f)
+                        If TypeOf f Is frmPassword Then
+                            Dim fPassword As frmPassword = DirectCast(f, frmPassword)
+                            fPassword.txtPassword.Text = "wrong"
+                            Ui.ClickOn(fPassword.btnOK)
+                            Assert.True(fPassword.Visible)
+                            fPassword.txtPassword.Text = "letmein"
+                            Ui.ClickOn(fPassword.btnOK)
+                        Else
+                            f.DialogResult = DialogResult.OK
+                        End If
+                    End Sub)
+                Assert.Equal("The password is incorrect.", lTexts(1))
+                Assert.Single(Screens.OpenForms(Of frmSettings))
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AccountIsAddedThroughLoginWithTheNewDevicePinAndRemoved()
+        StandIn.UseMain()
+        ' Mono's ListBox keeps its old position when the list is rebound, so the first account is
+        ' the one removed.
+        Settings.Accounts.Add(New AccountSettings("other", "other@example.com", "p"))
+        Using fAccounts As New frmSettingsAccounts
+            fAccounts.Show()
+            Dim lForms As New List(Of Type)
+            Ui.Answering(Sub() Ui.ClickOn(fAccounts.butAdd),
+                         Sub(f)
+                             lForms.Add(f.GetType())
+                             If TypeOf f Is frmLogin Then
+                                 Dim fLogin As frmLogin = DirectCast(f, frmLogin)
+                                 fLogin.txtUsername.Text = StandIn.Email
+                                 fLogin.txtPassword.Text = StandIn.Password
+                                 Ui.ClickOn(fLogin.butLogin)
+                             Else
+                                 Screens.EnterPin(f, StandIn.Pin)
+                             End If
+                         End Sub)
+            Assert.Equal({GetType(frmLogin), GetType(frmPin)}, lForms)
+            Assert.Equal(StandIn.Email, Settings.Accounts(1).UserName)
+            Assert.Equal(StandIn.StoreName, LAWebService.GetMerchantInfo(Settings.Accounts(1).AuthToken).staff.username)
+            Assert.Contains("<UserName>" & StandIn.Email & "</UserName>", File.ReadAllText(clsSettings.SettingsFile))
+
+            fAccounts.lbAccounts.SelectedIndex = 0
+            Ui.ClickOn(fAccounts.butDelete)
+            Assert.Equal(StandIn.Email, Settings.Accounts.Single().UserName)
+            Assert.DoesNotContain("other@example.com", File.ReadAllText(clsSettings.SettingsFile))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AboutOpensOnceAndAgainAfterItIsClosed()
+        TestSupport.ResetSettings()
+        Screens.WithButton(
+            Sub(b)
+                Dim mnuAbout As ToolStripMenuItem = Ui.Field(Of ToolStripMenuItem)(b, "mnuAbout")
+                mnuAbout.PerformClick()
+                mnuAbout.PerformClick()
+                Dim fAbout As frmAbout = Screens.OpenForms(Of frmAbout).Single()
+                Ui.ClickOn(fAbout.btnClose)
+                Assert.True(fAbout.IsDisposed)
+                mnuAbout.PerformClick()
+                Assert.NotSame(fAbout, Screens.OpenForms(Of frmAbout).Single())
+            End Sub)
+    End Sub
+
 End Class

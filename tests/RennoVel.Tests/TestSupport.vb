@@ -57,7 +57,9 @@ Public Module Ui
                                         For Each fOpen As Form In Application.OpenForms.Cast(Of Form).ToList()
                                             If fOpen.Modal AndAlso fOpen.Visible AndAlso hsSeen.Add(fOpen) Then
                                                 lTexts.Add(TextOf(fOpen))
-                                                aAnswer(fOpen)
+                                                ' Answered after this tick, so that the timer
+                                                ' also answers the windows the answer opens.
+                                                fOpen.BeginInvoke(aAnswer, fOpen)
                                             ElseIf fOpen.Modal AndAlso fOpen.Visible AndAlso DateTime.Now > dtEnd Then
                                                 fOpen.DialogResult = DialogResult.Abort
                                             End If
@@ -74,6 +76,23 @@ Public Module Ui
     ''' </summary>
     Public Function Answering(aAction As Action, drResult As DialogResult) As List(Of String)
         Return Answering(aAction, Sub(f) f.DialogResult = drResult)
+    End Function
+
+    ''' <summary>
+    ''' Answers Mono's open or save file dialog with a file, as a user types its path and
+    ''' presses Open or Save.
+    ''' </summary>
+    Public Sub ChooseFile(fDialog As Form, strPath As String)
+        Dim cbName As ComboBox = fDialog.Controls.OfType(Of ComboBox).First(Function(c) c.DropDownStyle <> ComboBoxStyle.DropDownList)
+        cbName.Text = strPath
+        ClickOn(fDialog.Controls.OfType(Of Button).First(Function(b) b.Text = "Save" OrElse b.Text = "Open"))
+    End Sub
+
+    ''' <summary>
+    ''' A private field of a form, such as a menu item.
+    ''' </summary>
+    Public Function Field(Of T)(objOwner As Object, strName As String) As T
+        Return CType(objOwner.GetType().GetField("_" & strName, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(objOwner), T)
     End Function
 
     ''' <summary>

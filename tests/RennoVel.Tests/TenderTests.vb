@@ -1,0 +1,104 @@
+<Collection("Program")>
+Public Class TenderTests
+
+    <Fact>
+    Public Sub EarnShowsTheOrdersQrCodeAndAbortCancelsIt()
+        Dim asAccount As AccountSettings = StandIn.SignedInAccount()
+        Settings.StoreMultiplier = 10
+        Dim decBefore As Decimal = Screens.Balance(asAccount)
+        Dim fTender As frmTender = Screens.StartTender(TenderModeEnum.EarnPoints, asAccount)
+        Screens.EnterAmount(fTender, "5")
+        Screens.WaitForPanel(fTender, "pnlQr")
+        Assert.Matches("^[0-9A-F]{32}$", Ui.Find(Of QrCodeDisplay)(fTender, "qcdQr").QrCodeData)
+        Assert.Equal("Points Earned : 50 points", fTender.lblQrLine2.Text)
+        Assert.Equal(decBefore - 50, Screens.Balance(asAccount))
+
+        Ui.ClickOn(fTender.abQrAbort)
+        Screens.WaitClosed(fTender)
+        Assert.Equal(decBefore, Screens.Balance(asAccount))
+    End Sub
+
+    <Fact>
+    Public Sub EarnBeyondTheStoreBalanceAsksAndNoMakesNoOrderWhileCloseKeepsOne()
+        Dim asAccount As AccountSettings = StandIn.SignedInAccount()
+        Settings.StoreMultiplier = 10
+        Dim decBefore As Decimal = Screens.Balance(asAccount)
+        Dim fTender As frmTender = Screens.StartTender(TenderModeEnum.EarnPoints, asAccount)
+        Screens.EnterAmount(fTender, "1000000")
+        Screens.WaitForPanel(fTender, "pnlQuery")
+        Assert.Equal("Insufficient credit.", Ui.Find(Of Label)(fTender, "lblQueryCaption").Text)
+        Ui.ClickOn(fTender.abQuery1)
+        Screens.WaitClosed(fTender)
+        Assert.Equal(decBefore, Screens.Balance(asAccount))
+
+        fTender = Screens.StartTender(TenderModeEnum.EarnPoints, asAccount)
+        Screens.EnterAmount(fTender, "1")
+        Screens.WaitForPanel(fTender, "pnlQr")
+        Assert.Equal("Close", fTender.abQrCheck.Text)
+        Ui.ClickOn(fTender.abQrCheck)
+        Screens.WaitClosed(fTender)
+        Assert.Equal(decBefore - 10, Screens.Balance(asAccount))
+    End Sub
+
+    <Fact>
+    Public Sub SpendIsCompleteOnceTheCustomerAccepts()
+        Dim asAccount As AccountSettings = StandIn.SignedInAccount()
+        Dim fTender As frmTender = Screens.StartTender(TenderModeEnum.SpendPoints, asAccount)
+        Screens.EnterAmount(fTender, "2")
+        Screens.WaitForPanel(fTender, "pnlQr")
+        Assert.Equal("Points Spent : 20 points", fTender.lblQrLine2.Text)
+        Ui.ClickOn(fTender.abQrCheck)
+        Assert.False(Ui.WaitFor(Function() Screens.Shows(fTender, "pnlComplete"), 2), "complete while pending")
+        Screens.WaitForPanel(fTender, "pnlQr")
+
+        StandIn.Main.Accept(Ui.Find(Of QrCodeDisplay)(fTender, "qcdQr").QrCodeData)
+        Ui.ClickOn(fTender.abQrCheck)
+        Screens.WaitForPanel(fTender, "pnlComplete")
+        Assert.Equal("Redeem Complete", Ui.Find(Of Label)(fTender, "lblCompleteCaption").Text)
+        Ui.ClickOn(fTender.abCompleteClose)
+        Screens.WaitClosed(fTender)
+    End Sub
+
+    <Fact>
+    Public Sub SpendAbortFailsTheRedeemAndCancelsTheOrder()
+        Dim asAccount As AccountSettings = StandIn.SignedInAccount()
+        Dim fTender As frmTender = Screens.StartTender(TenderModeEnum.SpendPoints, asAccount)
+        Screens.EnterAmount(fTender, "1")
+        Screens.WaitForPanel(fTender, "pnlQr")
+        Dim strToken As String = Ui.Find(Of QrCodeDisplay)(fTender, "qcdQr").QrCodeData
+        Ui.ClickOn(fTender.abQrAbort)
+        Screens.WaitForPanel(fTender, "pnlComplete")
+        Assert.Equal("Redeem Failed", Ui.Find(Of Label)(fTender, "lblCompleteCaption").Text)
+        Ui.ClickOn(fTender.abCompleteClose)
+        Screens.WaitClosed(fTender)
+        ' A cancelled order can no longer be accepted.
+        Assert.Throws(Of Net.WebException)(Sub() StandIn.Main.Accept(strToken))
+    End Sub
+
+    <Fact>
+    Public Sub DirectTenderRunsOnTheFirstAccount()
+        Dim asAccount As AccountSettings = StandIn.SignedInAccount()
+        Settings.Accounts.Add(asAccount)
+        Settings.StoreMultiplier = 10
+        Settings.SaveSettings()
+        Dim decBefore As Decimal = Screens.Balance(asAccount)
+        Dim pTender As Process = Process.Start(New ProcessStartInfo("mono", """" & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "RennoVel.exe") & """ /amount 3 /mode counter") With {.UseShellExecute = False})
+        Try
+            Assert.True(Ui.WaitFor(Function() Screens.Balance(asAccount) = decBefore - 30, 30), "no order on the first account")
+        Finally
+            pTender.Kill()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub BalanceRefreshUpdatesEveryAccount()
+        Dim asAccount As AccountSettings = StandIn.SignedInAccount()
+        Settings.Accounts.Add(asAccount)
+        Dim blnRaised As Boolean
+        AddHandler asAccount.BalanceChanged, Sub(d) blnRaised = True
+        MerchantBalance.TriggerBalanceUpdate()
+        Assert.True(Ui.WaitFor(Function() blnRaised AndAlso asAccount.StoreName = StandIn.StoreName))
+        Assert.Equal(Screens.Balance(asAccount), asAccount.AccountBalance)
+    End Sub
+
+End Class
