@@ -82,6 +82,32 @@ Public Class PrintingTests
     End Sub
 
     <Fact>
+    Public Sub SettingsTestPrintUsesTheRawDialogsCutAndOkSavesIt()
+        TestSupport.ResetSettings()
+        File.WriteAllBytes(RAW_FILE, New Byte() {})
+        Using fSettings As New frmSettings
+            fSettings.Show()
+            fSettings.cbPrintingEnable.Checked = True
+            fSettings.cbPrinter.SelectedItem = CType(fSettings.cbPrinter.DataSource, List(Of ReceiptPrinter.ReceiptPrinterDevice)).OfType(Of ReceiptPrinter.ReceiptPrinterDeviceRaw).First(Function(p) p.Name = RAW_QUEUE)
+            Ui.Answering(Sub() Ui.ClickOn(fSettings.butPrinterSettings),
+                         Sub(f)
+                             DirectCast(f, frmSettingsRaw).nudCut.Value = 21
+                             Ui.ClickOn(Ui.Find(Of Button)(f, "butOk"))
+                         End Sub)
+            Ui.ClickOn(Ui.Find(Of Button)(fSettings, "butTestPrint"))
+            Assert.Equal("Success", fSettings.lblPrintResult.Text)
+            Assert.True(Ui.WaitFor(Function() New FileInfo(RAW_FILE).Length > 0, 10), "the job reached the queue's file")
+            Dim abytJob As Byte() = File.ReadAllBytes(RAW_FILE)
+            Assert.Equal(New Byte() {29, 118, &H30, 0, 64, 0}, abytJob.Take(6))
+            Assert.Equal(New Byte() {29, 86, &H41, 21}, abytJob.Skip(abytJob.Length - 4))
+            Ui.ClickOn(Ui.Find(Of Button)(fSettings, "butOk"))
+        End Using
+        Assert.Equal(PrinterType.Raw, Settings.PrinterType)
+        Assert.Equal(RAW_QUEUE, Settings.PrinterName)
+        Assert.Equal(21, Settings.RawPrintCutDots)
+    End Sub
+
+    <Fact>
     Public Sub RawJobToAnUnknownPrinterRaises()
         Using bmp As Bitmap = HalfBlackBitmap(16, 2)
             Assert.ThrowsAny(Of Exception)(Sub() ReceiptPrinter.PrintBitmapRaw(New ReceiptPrinter.ReceiptPrinterDeviceRaw("NoSuchPrinter"), bmp, 10))

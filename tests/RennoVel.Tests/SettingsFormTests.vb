@@ -46,6 +46,13 @@ Public Class SettingsFormTests
         Using fSettings As New frmSettings
             fSettings.Show()
             fSettings.txtEmailServer.Text = "smtp.example"
+            Ui.Answering(Sub() GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(fSettings, New Object() {New KeyEventArgs(Keys.Control Or Keys.Alt Or Keys.Shift Or Keys.U)}),
+                         Sub(f)
+                             Dim fUri As frmSettingsWebServiceUri = DirectCast(f, frmSettingsWebServiceUri)
+                             fUri.WebServiceSource = WebServiceSource.Custom
+                             fUri.WebServiceCustomURI = "http://127.0.0.1:8765/"
+                             Ui.ClickOn(Ui.Find(Of Button)(f, "butOk"))
+                         End Sub)
             fSettings.cbAdminPassRequired.Checked = True
             fSettings.txtAdminPassword1.Text = "letmein"
             fSettings.txtAdminPassword2.Text = "letmein"
@@ -53,6 +60,8 @@ Public Class SettingsFormTests
         End Using
         Dim strXml As String = File.ReadAllText(clsSettings.SettingsFile)
         Assert.Contains("<EmailServer>smtp.example</EmailServer>", strXml)
+        Assert.Contains("<WebServiceSource>Custom</WebServiceSource>", strXml)
+        Assert.Contains("<WebServiceCustomURI>http://127.0.0.1:8765/</WebServiceCustomURI>", strXml)
         Assert.Contains("<AdministratorPasswordHash>" & Crypto.SHA256("letmein") & "</AdministratorPasswordHash>", strXml)
         Assert.DoesNotContain("letmein", strXml)
     End Sub

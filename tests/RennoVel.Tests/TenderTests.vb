@@ -19,6 +19,55 @@ Public Class TenderTests
     End Sub
 
     <Fact>
+    Public Sub EarnQrScreenShowsTheCustomerQrPrintsAndSendsBySmsAndEmail()
+        Dim asAccount As AccountSettings = StandIn.SignedInAccount()
+        Settings.CustomerQrEnable = True
+        Settings.PrinterEnable = True
+        Settings.PrinterType = PrinterType.Opos
+        Settings.PrinterName = Microsoft.PointOfService.PosPrinter.DeviceName
+        Smtp.Main.UseIt()
+        If Directory.Exists(Microsoft.PointOfService.PosPrinter.Folder) Then Directory.Delete(Microsoft.PointOfService.PosPrinter.Folder, True)
+        Dim fTender As frmTender = Screens.StartTender(TenderModeEnum.EarnPoints, asAccount)
+        Screens.EnterAmount(fTender, "4")
+        Screens.WaitForPanel(fTender, "pnlQr")
+        Dim strToken As String = Ui.Find(Of QrCodeDisplay)(fTender, "qcdQr").QrCodeData
+        Assert.Equal(strToken, Screens.OpenForms(Of frmCustomerQr).Single().Token)
+
+        Dim strJournal As String = Path.Combine(Microsoft.PointOfService.PosPrinter.Folder, "journal.txt")
+        Ui.ClickOn(fTender.abQrPrint)
+        Assert.True(Ui.WaitFor(Function() File.Exists(strJournal) AndAlso File.ReadAllText(strJournal).Contains("CUT")), "nothing printed")
+        Dim strKept As String = Path.Combine(Microsoft.PointOfService.PosPrinter.Folder, File.ReadLines(strJournal).First().Split(" "c)(1))
+        Using bmpKept As New Drawing.Bitmap(strKept)
+            Assert.Equal(strToken, New ZXing.BarcodeReader().Decode(bmpKept).Text)
+        End Using
+
+        Ui.Answering(Sub()
+                         Ui.ClickOn(fTender.abQrSms)
+                         Ui.WaitFor(Function() File.Exists(StandIn.Main.Outbox) AndAlso File.ReadAllText(StandIn.Main.Outbox).Contains("0412345680"))
+                     End Sub,
+                     Sub(f)
+                         Ui.Find(Of TextBox)(f, "txtPin").Text = "0412345680"
+                         Ui.ClickOn(Ui.Find(Of Control)(f, "mbPickAmountEnter"))
+                     End Sub)
+        Assert.Contains("0412345680" & vbTab & "Rennovel" & vbTab & "You earned 40 points.", File.ReadAllText(StandIn.Main.Outbox))
+
+        Ui.Answering(Sub()
+                         Ui.ClickOn(fTender.abQrEmail)
+                         Smtp.Main.Received(strToken)
+                     End Sub,
+                     Sub(f)
+                         Ui.Find(Of TextBox)(f, "txtEMail").Text = "guest@example.com"
+                         Ui.ClickOn(DirectCast(f, frmEmail).abAccept)
+                     End Sub)
+        Assert.Contains("You earned 40 points", Smtp.Main.Received(strToken))
+
+        Screens.WaitForPanel(fTender, "pnlQr")
+        Ui.ClickOn(fTender.abQrAbort)
+        Screens.WaitClosed(fTender)
+        Assert.Empty(Screens.OpenForms(Of frmCustomerQr))
+    End Sub
+
+    <Fact>
     Public Sub EarnBeyondTheStoreBalanceAsksAndNoMakesNoOrderWhileCloseKeepsOne()
         Dim asAccount As AccountSettings = StandIn.SignedInAccount()
         Settings.StoreMultiplier = 10
