@@ -85,9 +85,9 @@ Public Class Service
                 Return ListOrders(rRequest)
             Case "DELETE merchant/orders"
                 If Not m_hsTokens.Contains(CStr(joBody("authentication_token"))) Then Return Unauthorized()
-                Return CancelOrder(Integer.Parse(astrPath(2)))
+                Return EndPending(m_lOrders.FirstOrDefault(Function(o) CInt(o("id")) = Integer.Parse(astrPath(2))), "cancelled")
             Case "POST guest/" & If(astrPath.Length > 1, astrPath(1), "")
-                Return AcceptOrder(astrPath(1))
+                Return EndPending(m_lOrders.FirstOrDefault(Function(o) CStr(o("token")) = astrPath(1)), "accepted")
             Case "GET s/" & If(astrPath.Length > 1, astrPath(1), "")
                 If Not m_dicLinks.ContainsKey(astrPath(1)) Then Return Errors(404, "not_found", "No such link.")
                 Return New Response(301, "text/plain", "") With {.Location = m_dicLinks(astrPath(1))}
@@ -160,27 +160,16 @@ Public Class Service
     End Function
 
     ''' <summary>
-    ''' Only a pending order can be cancelled; a counter order's points go back to the store.
+    ''' Only a pending order can be cancelled (a counter order's points go back to the store) or
+    ''' accepted, by the customer who scans its QR code.
     ''' </summary>
-    Private Function CancelOrder(intId As Integer) As Response
-        Dim joOrder As JObject = m_lOrders.FirstOrDefault(Function(o) CInt(o("id")) = intId)
+    Private Function EndPending(joOrder As JObject, strState As String) As Response
         If joOrder Is Nothing Then Return Errors(404, "not_found", "No such order.")
-        If CStr(joOrder("state")) <> "pending" Then Return Errors(422, "invalid_state", "Only a pending order can be cancelled.")
-        joOrder("state") = "cancelled"
+        If CStr(joOrder("state")) <> "pending" Then Return Errors(422, "invalid_state", "Only a pending order can be " & strState & ".")
+        joOrder("state") = strState
         joOrder("updated_at") = DateTime.UtcNow
-        If m_dicPaidByStore.ContainsKey(intId) Then m_decBalance += m_dicPaidByStore(intId)
-        Return Json(200, New JObject From {{"order", joOrder}})
-    End Function
-
-    ''' <summary>
-    ''' The customer who scans the QR code accepts the pending order with this token.
-    ''' </summary>
-    Private Function AcceptOrder(strToken As String) As Response
-        Dim joOrder As JObject = m_lOrders.FirstOrDefault(Function(o) CStr(o("token")) = strToken)
-        If joOrder Is Nothing Then Return Errors(404, "not_found", "No such order.")
-        If CStr(joOrder("state")) <> "pending" Then Return Errors(422, "invalid_state", "Only a pending order can be accepted.")
-        joOrder("state") = "accepted"
-        joOrder("updated_at") = DateTime.UtcNow
+        Dim intId As Integer = CInt(joOrder("id"))
+        If strState = "cancelled" AndAlso m_dicPaidByStore.ContainsKey(intId) Then m_decBalance += m_dicPaidByStore(intId)
         Return Json(200, New JObject From {{"order", joOrder}})
     End Function
 
