@@ -10,10 +10,6 @@ Public Class PrintingTests
     Private Const RAW_QUEUE As String = "Raw"
     Private Const RAW_FILE As String = "/tmp/rennovel-raw.bin"
 
-    Private Shared Function Journal() As String()
-        Return File.ReadAllLines(Path.Combine(PosPrinter.Folder, "journal.txt"))
-    End Function
-
     Private Shared Function HalfBlackBitmap(intWidth As Integer, intHeight As Integer) As Bitmap
         Dim bmp As New Bitmap(intWidth, intHeight)
         Using g As Graphics = Graphics.FromImage(bmp)
@@ -32,7 +28,7 @@ Public Class PrintingTests
         Using bmp As Bitmap = HalfBlackBitmap(256, 100)
             ReceiptPrinter.PrintBitmap(rpdPrinter, bmp)
         End Using
-        Dim astrJournal As String() = Journal()
+        Dim astrJournal As String() = TestSupport.PosJournal()
         Assert.StartsWith("BITMAP ", astrJournal(0))
         Assert.Equal("CUT 95", astrJournal.Last())
         Using bmpKept As New Bitmap(Path.Combine(PosPrinter.Folder, astrJournal(0).Split(" "c)(1)))
@@ -57,10 +53,10 @@ Public Class PrintingTests
             End Using
             If Directory.Exists(PosPrinter.Folder) Then Directory.Delete(PosPrinter.Folder, True)
             ReceiptPrinter.PrintVoucher(ReceiptPrinter.GetPrinter(PosPrinter.DeviceName, PrinterType.Opos), "RECEIPT-TOKEN", TenderModeEnum.EarnPoints, 12.5D, 125D)
-            Using bmpKept As New Bitmap(Path.Combine(PosPrinter.Folder, Journal()(0).Split(" "c)(1)))
+            Using bmpKept As New Bitmap(Path.Combine(PosPrinter.Folder, TestSupport.PosJournal()(0).Split(" "c)(1)))
                 Assert.Equal("RECEIPT-TOKEN", New BarcodeReader().Decode(bmpKept).Text)
             End Using
-            Assert.Equal("CUT 95", Journal().Last())
+            Assert.Equal("CUT 95", TestSupport.PosJournal().Last())
         Finally
             File.Delete(strTemplate)
         End Try

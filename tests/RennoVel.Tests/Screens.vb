@@ -24,7 +24,7 @@ Public Module Screens
     ''' </summary>
     Public Sub Press(bButton As frmButton)
         For Each strEvent As String In {"OnMouseDown", "OnMouseUp"}
-            GetType(Control).GetMethod(strEvent, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(bButton, New Object() {New MouseEventArgs(MouseButtons.Left, 1, 10, 10, 0)})
+            Ui.Raise(bButton, strEvent, New MouseEventArgs(MouseButtons.Left, 1, 10, 10, 0))
         Next
     End Sub
 

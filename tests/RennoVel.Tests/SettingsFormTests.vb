@@ -46,7 +46,7 @@ Public Class SettingsFormTests
         Using fSettings As New frmSettings
             fSettings.Show()
             fSettings.txtEmailServer.Text = "smtp.example"
-            Ui.Answering(Sub() GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(fSettings, New Object() {New KeyEventArgs(Keys.Control Or Keys.Alt Or Keys.Shift Or Keys.U)}),
+            Ui.Answering(Sub() Ui.Raise(fSettings, "OnKeyDown", New KeyEventArgs(Keys.Control Or Keys.Alt Or Keys.Shift Or Keys.U)),
                          Sub(f)
                              Dim fUri As frmSettingsWebServiceUri = DirectCast(f, frmSettingsWebServiceUri)
                              fUri.WebServiceSource = WebServiceSource.Custom

@@ -19,10 +19,7 @@ Public Class Smtp
     End Property
 
     Private Sub New()
-        Dim tlFree As New TcpListener(IPAddress.Loopback, 0)
-        tlFree.Start()
-        Port = CType(tlFree.LocalEndpoint, IPEndPoint).Port
-        tlFree.Stop()
+        Port = TestSupport.FreePort()
         Dim psiStart As New ProcessStartInfo("/usr/bin/python3", "-m aiosmtpd -n -l 127.0.0.1:" & Port & " -c aiosmtpd.handlers.Debugging stdout") With {
             .UseShellExecute = False, .RedirectStandardOutput = True}
         psiStart.EnvironmentVariables("PYTHONUNBUFFERED") = "1"

@@ -1,7 +1,6 @@
 ' Test helper: starts the RewardsService stand-in (stubs/RewardsService, built with this project)
 ' on a free port, and points the program's settings at it.
 Imports System.Net
-Imports System.Net.Sockets
 
 Public Class StandIn
     Public Const Email As String = "staff@example.com"
@@ -26,10 +25,7 @@ Public Class StandIn
     End Property
 
     Public Sub New(strVersion As String)
-        Dim tlFree As New TcpListener(IPAddress.Loopback, 0)
-        tlFree.Start()
-        Port = CType(tlFree.LocalEndpoint, IPEndPoint).Port
-        tlFree.Stop()
+        Port = TestSupport.FreePort()
         Dim strRoot As String = AppDomain.CurrentDomain.BaseDirectory
         While Not Directory.Exists(Path.Combine(strRoot, "stubs"))
             strRoot = Path.GetDirectoryName(strRoot.TrimEnd(Path.DirectorySeparatorChar))

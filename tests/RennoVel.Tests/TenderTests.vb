@@ -33,10 +33,9 @@ Public Class TenderTests
         Dim strToken As String = Ui.Find(Of QrCodeDisplay)(fTender, "qcdQr").QrCodeData
         Assert.Equal(strToken, Screens.OpenForms(Of frmCustomerQr).Single().Token)
 
-        Dim strJournal As String = Path.Combine(Microsoft.PointOfService.PosPrinter.Folder, "journal.txt")
         Ui.ClickOn(fTender.abQrPrint)
-        Assert.True(Ui.WaitFor(Function() File.Exists(strJournal) AndAlso File.ReadAllText(strJournal).Contains("CUT")), "nothing printed")
-        Dim strKept As String = Path.Combine(Microsoft.PointOfService.PosPrinter.Folder, File.ReadLines(strJournal).First().Split(" "c)(1))
+        Assert.True(Ui.WaitFor(Function() TestSupport.PosJournal().Contains("CUT 95")), "nothing printed")
+        Dim strKept As String = Path.Combine(Microsoft.PointOfService.PosPrinter.Folder, TestSupport.PosJournal().First().Split(" "c)(1))
         Using bmpKept As New Drawing.Bitmap(strKept)
             Assert.Equal(strToken, New ZXing.BarcodeReader().Decode(bmpKept).Text)
         End Using

@@ -13,6 +13,25 @@ Public Module TestSupport
         modMain.Settings = clsSettings.LoadSettings()
     End Sub
 
+    ''' <summary>
+    ''' A port of 127.0.0.1 that nothing listens on, for a server the tests start.
+    ''' </summary>
+    Public Function FreePort() As Integer
+        Dim tlFree As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        tlFree.Start()
+        FreePort = CType(tlFree.LocalEndpoint, Net.IPEndPoint).Port
+        tlFree.Stop()
+    End Function
+
+    ''' <summary>
+    ''' The lines the OPOS stand-in's printer has kept (BITMAP file, TEXT, CUT); none before
+    ''' it prints.
+    ''' </summary>
+    Public Function PosJournal() As String()
+        Dim strJournal As String = Path.Combine(Microsoft.PointOfService.PosPrinter.Folder, "journal.txt")
+        Return If(File.Exists(strJournal), File.ReadAllLines(strJournal), New String() {})
+    End Function
+
 End Module
 
 ''' <summary>
@@ -27,7 +46,14 @@ Public Module Ui
     ''' </summary>
     Public Sub ClickOn(cControl As Control)
         Assert.True(cControl.Enabled, cControl.Name & " is disabled")
-        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(cControl, New Object() {EventArgs.Empty})
+        Raise(cControl, "OnClick", EventArgs.Empty)
+    End Sub
+
+    ''' <summary>
+    ''' Calls the control's protected On… method, as Windows Forms does for a mouse or key event.
+    ''' </summary>
+    Public Sub Raise(cControl As Control, strMethod As String, eArgs As EventArgs)
+        GetType(Control).GetMethod(strMethod, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(cControl, New Object() {eArgs})
     End Sub
 
     Public Function Find(Of T As Control)(cParent As Control, strName As String) As T
