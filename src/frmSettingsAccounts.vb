@@ -23,7 +23,11 @@ Public Class frmSettingsAccounts
             Exit Sub
         End If
 
-        Settings.Accounts.Remove(DirectCast(lbAccounts.SelectedItem, AccountSettings))
+        ' Mono's ListBox keeps its selected index when rebound to a shorter list, so the selection
+        ' is cleared before the account is removed.
+        Dim asAccount As AccountSettings = DirectCast(lbAccounts.SelectedItem, AccountSettings)
+        lbAccounts.ClearSelected()
+        Settings.Accounts.Remove(asAccount)
         Settings.SaveSettings()
         lbAccounts.DataSource = Nothing
         lbAccounts.DataSource = Settings.Accounts

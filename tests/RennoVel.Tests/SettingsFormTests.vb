@@ -99,8 +99,6 @@ Public Class SettingsFormTests
     <Fact>
     Public Sub AccountIsAddedThroughLoginWithTheNewDevicePinAndRemoved()
         StandIn.UseMain()
-        ' Mono's ListBox keeps its old position when the list is rebound, so the first account is
-        ' the one removed.
         Settings.Accounts.Add(New AccountSettings("other", "other@example.com", "p"))
         Using fAccounts As New frmSettingsAccounts
             fAccounts.Show()
@@ -122,10 +120,11 @@ Public Class SettingsFormTests
             Assert.Equal(StandIn.StoreName, LAWebService.GetMerchantInfo(Settings.Accounts(1).AuthToken).staff.username)
             Assert.Contains("<UserName>" & StandIn.Email & "</UserName>", File.ReadAllText(clsSettings.SettingsFile))
 
-            fAccounts.lbAccounts.SelectedIndex = 0
+            fAccounts.lbAccounts.SelectedIndex = 1
             Ui.ClickOn(fAccounts.butDelete)
-            Assert.Equal(StandIn.Email, Settings.Accounts.Single().UserName)
-            Assert.DoesNotContain("other@example.com", File.ReadAllText(clsSettings.SettingsFile))
+            Assert.Equal("other@example.com", Settings.Accounts.Single().UserName)
+            Assert.Equal(1, fAccounts.lbAccounts.Items.Count)
+            Assert.DoesNotContain(StandIn.Email, File.ReadAllText(clsSettings.SettingsFile))
         End Using
     End Sub
 
