@@ -19,8 +19,8 @@ Public Class frmDebugImage
             ' Resize form to fit bitmap.
             Me.Size = value.Size + szSwell
 
-            ' Set image.
-            Me.pbImage.Image = value
+            ' Set image: a 32-bit copy, since Mono's PictureBox paints nothing of a 24-bit image.
+            Me.pbImage.Image = New Bitmap(value)
         End Set
     End Property
 End Class

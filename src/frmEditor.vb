@@ -247,7 +247,9 @@ Partial Public Class frmEditor
         ' The new image is shown before the old one is disposed, so the PictureBox never holds a
         ' disposed image. A Nothing argument clears the preview.
         imgTemp = pbOutput.Image
-        pbOutput.Image = bImage
+        ' Mono's PictureBox paints nothing of a 24-bit image, so the preview shows a 32-bit copy.
+        pbOutput.Image = If(bImage Is Nothing, Nothing, New Bitmap(bImage))
+        bImage?.Dispose()
 
         If (imgTemp IsNot Nothing) Then
             imgTemp.Dispose()

@@ -17,6 +17,7 @@ Public Class EditorDebugTests
             fEditor.txtLayout.Text = strLayout
             Assert.True(Ui.WaitFor(Function() fEditor.lblResult.Text = "Render OK", 5))
             Assert.Equal(512, fEditor.pbOutput.Image.Width)
+            Assert.True(PaintsDark(fEditor.pbOutput))
 
             Ui.Answering(Sub() fEditor.mnuFileSave.PerformClick(), Sub(f) Ui.ChooseFile(f, strFile))
             Assert.Equal(strLayout, File.ReadAllText(strFile))
@@ -42,13 +43,34 @@ Public Class EditorDebugTests
             Assert.Matches("0412345679\tRennovel\tYou earned 1 points\. Collect them at http://127\.0\.0\.1:\d+/s/", File.ReadAllLines(StandIn.Main.Outbox).Last())
 
             Dim intWidth As Integer
+            Dim blnPaints As Boolean
             Ui.Answering(Sub() Ui.ClickOn(fDebug.butViewEarnVoucherV2),
                          Sub(f)
                              intWidth = DirectCast(f, frmDebugImage).VoucherBitmap.Width
+                             blnPaints = PaintsDark(DirectCast(f, frmDebugImage).pbImage)
                              f.DialogResult = DialogResult.OK
                          End Sub)
             Assert.Equal(512, intWidth)
+            Assert.True(blnPaints)
         End Using
     End Sub
+
+    ''' <summary>
+    ''' Whether the picture box, as the screen shows it, has a dark pixel.
+    ''' </summary>
+    Private Function PaintsDark(pbBox As PictureBox) As Boolean
+        pbBox.Refresh()
+        Application.DoEvents()
+        Dim rShown As Drawing.Rectangle = Drawing.Rectangle.Intersect(pbBox.RectangleToScreen(pbBox.ClientRectangle), Screen.PrimaryScreen.Bounds)
+        Using bScreen As New Drawing.Bitmap(rShown.Width, rShown.Height), gScreen As Drawing.Graphics = Drawing.Graphics.FromImage(bScreen)
+            gScreen.CopyFromScreen(rShown.Location, Drawing.Point.Empty, rShown.Size)
+            For intY As Integer = 0 To bScreen.Height - 1 Step 2
+                For intX As Integer = 0 To bScreen.Width - 1 Step 2
+                    If bScreen.GetPixel(intX, intY).GetBrightness() < 0.2 Then Return True
+                Next
+            Next
+        End Using
+        Return False
+    End Function
 
 End Class
