@@ -33,7 +33,7 @@ Public Module Screens
     End Function
 
     ''' <summary>
-    ''' Types the PIN into frmPin and presses its Enter key.
+    ''' Types into the keypad's box (frmPin's PIN, frmMobileNumber's number) and presses its Enter key.
     ''' </summary>
     Public Sub EnterPin(fPin As Form, strPin As String)
         Ui.Find(Of TextBox)(fPin, "txtPin").Text = strPin

@@ -44,10 +44,7 @@ Public Class TenderTests
                          Ui.ClickOn(fTender.abQrSms)
                          Ui.WaitFor(Function() File.Exists(StandIn.Main.Outbox) AndAlso File.ReadAllText(StandIn.Main.Outbox).Contains("0412345680"))
                      End Sub,
-                     Sub(f)
-                         Ui.Find(Of TextBox)(f, "txtPin").Text = "0412345680"
-                         Ui.ClickOn(Ui.Find(Of Control)(f, "mbPickAmountEnter"))
-                     End Sub)
+                     Sub(f) Screens.EnterPin(f, "0412345680"))
         Assert.Contains("0412345680" & vbTab & "Rennovel" & vbTab & "You earned 40 points.", File.ReadAllText(StandIn.Main.Outbox))
 
         Ui.Answering(Sub()
