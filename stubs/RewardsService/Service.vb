@@ -68,7 +68,8 @@ Public Class Service
     Private Function WebService(rRequest As Request) As Response
         Dim joBody As JObject = If(rRequest.Body.Trim().StartsWith("{"), JObject.Parse(rRequest.Body), New JObject)
         Dim astrPath As String() = rRequest.Path.Trim("/"c).Split("/"c)
-        Select Case rRequest.Method & " " & astrPath(0) & "/" & If(astrPath.Length > 1, astrPath(1), "")
+        Dim strKey As String = If(astrPath.Length > 1, astrPath(1), "")
+        Select Case rRequest.Method & " " & astrPath(0) & "/" & strKey
             Case "POST merchant/sessions" : Return Login(CType(joBody("staff"), JObject))
             Case "GET merchant/me"
                 If Not m_hsTokens.Contains(rRequest.Query("authentication_token")) Then Return Unauthorized()
@@ -86,11 +87,11 @@ Public Class Service
             Case "DELETE merchant/orders"
                 If Not m_hsTokens.Contains(CStr(joBody("authentication_token"))) Then Return Unauthorized()
                 Return EndPending(m_lOrders.FirstOrDefault(Function(o) CInt(o("id")) = Integer.Parse(astrPath(2))), "cancelled")
-            Case "POST guest/" & If(astrPath.Length > 1, astrPath(1), "")
-                Return EndPending(m_lOrders.FirstOrDefault(Function(o) CStr(o("token")) = astrPath(1)), "accepted")
-            Case "GET s/" & If(astrPath.Length > 1, astrPath(1), "")
-                If Not m_dicLinks.ContainsKey(astrPath(1)) Then Return Errors(404, "not_found", "No such link.")
-                Return New Response(301, "text/plain", "") With {.Location = m_dicLinks(astrPath(1))}
+            Case "POST guest/" & strKey
+                Return EndPending(m_lOrders.FirstOrDefault(Function(o) CStr(o("token")) = strKey), "accepted")
+            Case "GET s/" & strKey
+                If Not m_dicLinks.ContainsKey(strKey) Then Return Errors(404, "not_found", "No such link.")
+                Return New Response(301, "text/plain", "") With {.Location = m_dicLinks(strKey)}
         End Select
         Return Errors(404, "not_found", "No such endpoint: " & rRequest.Method & " " & rRequest.Path)
     End Function

@@ -52,17 +52,15 @@ typedef struct {
     FILE *file;
 } PRINTER;
 
-/* Runs a program with its arguments and returns its exit status, or -1. */
-static int run(char *const argv[], int quiet)
+/* Runs a program with its arguments, its output discarded, and returns its exit status, or -1. */
+static int run(char *const argv[])
 {
     pid_t pid;
     int status;
     posix_spawn_file_actions_t actions;
     posix_spawn_file_actions_init(&actions);
-    if (quiet) {
-        posix_spawn_file_actions_addopen(&actions, 1, "/dev/null", 1, 0);
-        posix_spawn_file_actions_addopen(&actions, 2, "/dev/null", 1, 0);
-    }
+    posix_spawn_file_actions_addopen(&actions, 1, "/dev/null", 1, 0);
+    posix_spawn_file_actions_addopen(&actions, 2, "/dev/null", 1, 0);
     int rc = posix_spawnp(&pid, argv[0], &actions, NULL, argv, environ);
     posix_spawn_file_actions_destroy(&actions);
     if (rc != 0 || waitpid(pid, &status, 0) < 0)
@@ -77,7 +75,7 @@ BOOL OpenPrinterA(const char *pPrinterName, void **phPrinter, void *pDefault)
         return FALSE;
     }
     char *const argv[] = {"lpstat", "-p", (char *)pPrinterName, NULL};
-    if (run(argv, 1) != 0) {
+    if (run(argv) != 0) {
         errno = ENOENT;
         return FALSE;
     }
@@ -138,7 +136,7 @@ BOOL EndDocPrinter(void *hPrinter)
     fclose(p->file);
     p->file = NULL;
     char *const argv[] = {"lp", "-d", p->name, "-o", "raw", "-t", p->title, p->path, NULL};
-    int rc = run(argv, 1);
+    int rc = run(argv);
     unlink(p->path);
     free(p->title);
     p->title = NULL;
