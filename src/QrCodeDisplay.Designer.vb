@@ -27,7 +27,7 @@ Partial Class QrCodeDisplay
         'QrCodeDisplay
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
-        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Inherit
         Me.Name = "QrCodeDisplay"
         Me.ResumeLayout(False)
 

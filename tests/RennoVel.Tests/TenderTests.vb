@@ -9,7 +9,9 @@ Public Class TenderTests
         Dim fTender As frmTender = Screens.StartTender(TenderModeEnum.EarnPoints, asAccount)
         Screens.EnterAmount(fTender, "5")
         Screens.WaitForPanel(fTender, "pnlQr")
-        Assert.Matches("^[0-9A-F]{32}$", Ui.Find(Of QrCodeDisplay)(fTender, "qcdQr").QrCodeData)
+        Dim qcdQr As QrCodeDisplay = Ui.Find(Of QrCodeDisplay)(fTender, "qcdQr")
+        Assert.Matches("^[0-9A-F]{32}$", qcdQr.QrCodeData)
+        Assert.True(qcdQr.Right <= qcdQr.Parent.ClientSize.Width AndAlso qcdQr.Bottom <= qcdQr.Parent.ClientSize.Height, $"QR {qcdQr.Bounds} outside {qcdQr.Parent.ClientSize}")
         Assert.Equal("Points Earned : 50 points", fTender.lblQrLine2.Text)
         Assert.Equal(decBefore - 50, Screens.Balance(asAccount))
 
