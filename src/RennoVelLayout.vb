@@ -393,7 +393,7 @@ Public Class RennoVelLayout
 			Dim rOutsidePaddingRect As Rectangle = New Rectangle(sngX, sngY, sngWidth, sngHeight)
 
 			If rElementRect.Width > 0 AndAlso rElementRect.Height > 0 Then
-				Using bTarget As Bitmap = New Bitmap(rElementRect.Width, rElementRect.Height, PixelFormat.Format24bppRgb)
+				Using bTarget As Bitmap = New Bitmap(rElementRect.Width, rElementRect.Height, PixelFormat.Format32bppArgb)
 					Using gTarget As Graphics = Graphics.FromImage(bTarget)
 						Using bBrushRed As SolidBrush = New SolidBrush(Color.FromArgb(255, 0, 0))
 							gTarget.FillRectangle(bBrushRed, New Rectangle(0, 0, rElementRect.Width, rElementRect.Height))
