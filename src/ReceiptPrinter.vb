@@ -162,7 +162,9 @@ Public Class ReceiptPrinter
         ' not come from the page.
         rManual = New Rectangle(Settings.PrinterPaperLeft, Settings.PrinterPaperTop, Settings.PrinterPaperWidth, 10000)
       Else
-        rManual = New Rectangle(Me.DefaultPageSettings.PrintableArea.X, Me.DefaultPageSettings.PrintableArea.Y, Me.DefaultPageSettings.PrintableArea.Width, Me.DefaultPageSettings.PrintableArea.Height)
+        Dim rfArea As RectangleF = Me.DefaultPageSettings.PrintableArea
+        If rfArea.IsEmpty Then rfArea = New RectangleF(0, 0, Me.DefaultPageSettings.PaperSize.Width, Me.DefaultPageSettings.PaperSize.Height)
+        rManual = New Rectangle(rfArea.X, rfArea.Y, rfArea.Width, rfArea.Height)
       End If
 
       If ENABLE_HALF_SIZE Then
@@ -267,7 +269,9 @@ Public Class ReceiptPrinter
         fY = 0.72
       End If
 
-      Dim rRet As New RectangleF(pd.DefaultPageSettings.PrintableArea.X * fX, pd.DefaultPageSettings.PrintableArea.Y * fY, pd.DefaultPageSettings.PrintableArea.Width * fX, pd.DefaultPageSettings.PrintableArea.Height * fY)
+      Dim rfArea As RectangleF = pd.DefaultPageSettings.PrintableArea
+      If rfArea.IsEmpty Then rfArea = New RectangleF(0, 0, pd.DefaultPageSettings.PaperSize.Width, pd.DefaultPageSettings.PaperSize.Height)
+      Dim rRet As New RectangleF(rfArea.X * fX, rfArea.Y * fY, rfArea.Width * fX, rfArea.Height * fY)
 
       Return rRet
     End Using
@@ -402,17 +406,19 @@ Public Class ReceiptPrinter
                                                     Select prRes = CType(pr, PrinterResolution)
                                                     Order By prRes.X Descending,
                                              prRes.Y Descending Select prRes).FirstOrDefault
+        Dim rfArea As RectangleF = dDoc.DefaultPageSettings.PrintableArea
+        If rfArea.IsEmpty Then rfArea = New RectangleF(0, 0, dDoc.DefaultPageSettings.PaperSize.Width, dDoc.DefaultPageSettings.PaperSize.Height)
 
         If prHighest IsNot Nothing Then
           If ENABLE_HALF_SIZE Then
-            Return (dDoc.DefaultPageSettings.PrintableArea.Width / 100 / 2 * prHighest.X)
+            Return (rfArea.Width / 100 / 2 * prHighest.X)
           End If
-          Return (dDoc.DefaultPageSettings.PrintableArea.Width / 100 * prHighest.X)
+          Return (rfArea.Width / 100 * prHighest.X)
         Else
           If ENABLE_HALF_SIZE Then
-            Return (dDoc.DefaultPageSettings.PrintableArea.Width / 100 / 2 * 72)
+            Return (rfArea.Width / 100 / 2 * 72)
           End If
-          Return (dDoc.DefaultPageSettings.PrintableArea.Width / 100 * 72)
+          Return (rfArea.Width / 100 * 72)
         End If
       End Using
     End If

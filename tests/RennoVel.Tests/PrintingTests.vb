@@ -104,6 +104,23 @@ Public Class PrintingTests
     End Sub
 
     <Fact>
+    Public Sub SettingsTestPrintReachesTheDefaultPrinterInAutomaticPaperMode()
+        TestSupport.ResetSettings()
+        Settings.PrinterPaperManual = False
+        Assert.True(ReceiptPrinter.GetPrinterWidthPixels(ReceiptPrinter.GetPrinter("", PrinterType.WindowsDefault)) > 0, "the default printer has a width")
+        Dim strFolder As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "PDF")
+        Dim datStart As Date = Date.Now.AddSeconds(-1)
+        Using fSettings As New frmSettings
+            fSettings.Show()
+            fSettings.cbPrintingEnable.Checked = True
+            fSettings.cbPrinter.SelectedItem = CType(fSettings.cbPrinter.DataSource, List(Of ReceiptPrinter.ReceiptPrinterDevice)).OfType(Of ReceiptPrinter.ReceiptPrinterDeviceWindowsDefault).First()
+            Ui.ClickOn(Ui.Find(Of Button)(fSettings, "butTestPrint"))
+            Assert.Equal("Success", fSettings.lblPrintResult.Text)
+        End Using
+        Assert.True(Ui.WaitFor(Function() Directory.Exists(strFolder) AndAlso Directory.GetFiles(strFolder).Any(Function(f) File.GetLastWriteTime(f) >= datStart), 30), "a PDF in ~/PDF")
+    End Sub
+
+    <Fact>
     Public Sub RawJobToAnUnknownPrinterRaises()
         Using bmp As Bitmap = HalfBlackBitmap(16, 2)
             Assert.ThrowsAny(Of Exception)(Sub() ReceiptPrinter.PrintBitmapRaw(New ReceiptPrinter.ReceiptPrinterDeviceRaw("NoSuchPrinter"), bmp, 10))
