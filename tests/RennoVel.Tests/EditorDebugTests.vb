@@ -64,13 +64,8 @@ Public Class EditorDebugTests
         Dim rShown As Drawing.Rectangle = Drawing.Rectangle.Intersect(pbBox.RectangleToScreen(pbBox.ClientRectangle), Screen.PrimaryScreen.Bounds)
         Using bScreen As New Drawing.Bitmap(rShown.Width, rShown.Height), gScreen As Drawing.Graphics = Drawing.Graphics.FromImage(bScreen)
             gScreen.CopyFromScreen(rShown.Location, Drawing.Point.Empty, rShown.Size)
-            For intY As Integer = 0 To bScreen.Height - 1 Step 2
-                For intX As Integer = 0 To bScreen.Width - 1 Step 2
-                    If bScreen.GetPixel(intX, intY).GetBrightness() < 0.2 Then Return True
-                Next
-            Next
+            Return TestSupport.HasDarkPixel(bScreen)
         End Using
-        Return False
     End Function
 
 End Class

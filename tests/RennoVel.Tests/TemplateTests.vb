@@ -25,13 +25,7 @@ Public Class TemplateTests
         Using bmpLayout As Bitmap = lyaLayout.Render(512, RennoVelLayout.GetDataFromTransaction(Transaction.SampleTransaction, "My Store"))
             Dim cBlank As Color = bmpLayout.GetPixel(bmpLayout.Width - 10, bmpLayout.Height \ 2)
             Assert.True(Math.Min(cBlank.R, Math.Min(cBlank.G, cBlank.B)) >= 150, $"overlay drawn dark: {cBlank}")
-            Dim intDarkest As Integer = 255
-            For intX As Integer = 0 To bmpLayout.Width - 1
-                For intY As Integer = 0 To bmpLayout.Height - 1
-                    intDarkest = Math.Min(intDarkest, CInt(bmpLayout.GetPixel(intX, intY).GetBrightness() * 255))
-                Next
-            Next
-            Assert.True(intDarkest < 80, "no dark text")
+            Assert.True(TestSupport.HasDarkPixel(bmpLayout), "no dark text")
         End Using
     End Sub
 

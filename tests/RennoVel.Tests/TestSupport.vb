@@ -32,6 +32,18 @@ Public Module TestSupport
         Return If(File.Exists(strJournal), File.ReadAllLines(strJournal), New String() {})
     End Function
 
+    ''' <summary>
+    ''' Whether the bitmap has a dark pixel (brightness under 0.2), looking at every second pixel.
+    ''' </summary>
+    Public Function HasDarkPixel(bmp As Drawing.Bitmap) As Boolean
+        For intY As Integer = 0 To bmp.Height - 1 Step 2
+            For intX As Integer = 0 To bmp.Width - 1 Step 2
+                If bmp.GetPixel(intX, intY).GetBrightness() < 0.2 Then Return True
+            Next
+        Next
+        Return False
+    End Function
+
 End Module
 
 ''' <summary>
