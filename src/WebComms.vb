@@ -14,7 +14,7 @@ Public Class WebComms
 
     Private Shared ms_ueEncoding As UTF8Encoding
     ''' <summary>
-    ''' Shared across instances, so proxy fields set by one request stay in place for the next.
+    ''' Shared across instances; each request sets its proxy fields.
     ''' </summary>
     Private Shared ms_hHttp As Chilkat.Http
 
@@ -92,7 +92,7 @@ Public Class WebComms
             m_hrRequest.LoadBodyFromBytes(m_abytBody)
         End If
 
-        ' When UseProxy is False, the shared client keeps whatever proxy was last set.
+        ' When UseProxy is False, the shared client's proxy is cleared.
         If modMain.Settings.UseProxy Then
             Select Case modMain.Settings.ProxyMethod
                 Case ProxyMethodEnum.ManualProxy
@@ -101,10 +101,11 @@ Public Class WebComms
                     Http.ProxyPort = modMain.Settings.ProxyPort
 
                 Case ProxyMethodEnum.UseSystem
-                    ' Use system proxy settings.
+                    ' Use system proxy settings. GetProxy returns the target itself when the
+                    ' system has no proxy for it, and then no proxy is used.
                     With WebRequest.GetSystemWebProxy().GetProxy(m_ubUriBuilder.Uri)
-                        Http.ProxyDomain = .Host
-                        Http.ProxyPort = .Port
+                        Http.ProxyDomain = If(.Equals(m_ubUriBuilder.Uri), String.Empty, .Host)
+                        Http.ProxyPort = If(.Equals(m_ubUriBuilder.Uri), 0, .Port)
                     End With
 
                 ' Any ProxyMethod value other than the two above clears the proxy.
@@ -113,6 +114,9 @@ Public Class WebComms
                     Http.ProxyDomain = String.Empty
                     Http.ProxyPort = 0
             End Select
+        Else
+            Http.ProxyDomain = String.Empty
+            Http.ProxyPort = 0
         End If
 
         ' Send the request.

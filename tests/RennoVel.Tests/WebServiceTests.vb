@@ -66,6 +66,21 @@ Public Class WebServiceTests
     End Sub
 
     <Fact>
+    Public Sub ProxyIsLeftOutWhenTurnedOffOrWhenTheSystemHasNone()
+        Dim asAccount As AccountSettings = StandIn.SignedInAccount()
+        Dim fProxy As Func(Of String) = Function()
+                                            LAWebService.GetMerchantInfo(asAccount.AuthToken)
+                                            Return CType(GetType(WebComms).GetField("ms_hHttp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).GetValue(Nothing), Chilkat.Http).ProxyDomain
+                                        End Function
+        Assert.Equal("127.0.0.1", fProxy())
+        Settings.UseProxy = False
+        Assert.Equal("", fProxy())
+        Settings.UseProxy = True
+        Settings.ProxyMethod = ProxyMethodEnum.UseSystem
+        Assert.Equal("", fProxy())
+    End Sub
+
+    <Fact>
     Public Sub SmsGoesToTheOutboxAndABadNumberIsRefused()
         Dim siService As StandIn = StandIn.UseMain()
         SmsGateway.Send("0412345678", "You earned 10 points")
