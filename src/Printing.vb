@@ -80,10 +80,11 @@ Public Class RawPrint
 
 
     ''' <summary>
-    ''' This is called only from Dispose(True). It ends the document the constructor started and
-    ''' releases the handle.
+    ''' This is called only from Dispose(True). It ends the page and the document the constructor
+    ''' started and releases the handle.
     ''' </summary>
     Private Sub Close()
+        EndPagePrinter(m_ipHPrinter)
         EndDocPrinter(m_ipHPrinter)
         ClosePrinter(m_ipHPrinter)
     End Sub

@@ -372,13 +372,17 @@ Public Class ReceiptPrinter
 
     If Not ppPrinter Is Nothing Then
       ppPrinter.Open()
-      ppPrinter.Claim(1000)
-      ppPrinter.DeviceEnabled = True
+      Try
+        ppPrinter.Claim(1000)
+        ppPrinter.DeviceEnabled = True
 
-      If ppPrinter.CapRecBitmap Then ppRet = ppPrinter.RecLineWidth
+        If ppPrinter.CapRecBitmap Then ppRet = ppPrinter.RecLineWidth
 
-      ppPrinter.Release()
-      ppPrinter.Close()
+        ppPrinter.Release()
+      Finally
+        ' Close also releases a device that is still claimed.
+        ppPrinter.Close()
+      End Try
     End If
 
     Return ppRet
@@ -455,39 +459,45 @@ Public Class ReceiptPrinter
 
     If Not ppPrinter Is Nothing Then
       ppPrinter.Open()
-      ppPrinter.Claim(1000)
-      ppPrinter.DeviceEnabled = True
+      Try
+        ppPrinter.Claim(1000)
+        ppPrinter.DeviceEnabled = True
 
-      If ppPrinter.CapRecBitmap Then
-        Dim strTempDirectory As String = Path.Combine(Path.GetTempPath, "Rennovel")
+        If ppPrinter.CapRecBitmap Then
+          Dim strTempDirectory As String = Path.Combine(Path.GetTempPath, "Rennovel")
 
-        If Not Directory.Exists(strTempDirectory) Then
-          Directory.CreateDirectory(strTempDirectory)
+          If Not Directory.Exists(strTempDirectory) Then
+            Directory.CreateDirectory(strTempDirectory)
+          End If
+
+          strTempDirectory = Path.Combine(strTempDirectory, (Rnd() * 1000000).ToString & ".bmp")
+
+          Try
+            bBitmap.Save(strTempDirectory, System.Drawing.Imaging.ImageFormat.Bmp)
+
+            ' Passing RecLineWidth scales the image to the full receipt line, centred.
+            ppPrinter.PrintBitmap(PrinterStation.Receipt, strTempDirectory, ppPrinter.RecLineWidth, PosPrinter.PrinterBitmapCenter)
+
+            If ppPrinter.CapRecPaperCut Then
+              ' Feeds RecLinesToPaperCut blank lines so the printed image clears the cutter before
+              ' the cut.
+              For iLine = 0 To (ppPrinter.RecLinesToPaperCut - 1)
+                ppPrinter.PrintNormal(PrinterStation.Receipt, vbCrLf)
+              Next
+
+              ' CutPaper takes a percentage, so 95 requests a partial cut instead of a full one.
+              ppPrinter.CutPaper(95)
+            End If
+          Finally
+            File.Delete(strTempDirectory)
+          End Try
         End If
 
-        strTempDirectory = Path.Combine(strTempDirectory, (Rnd() * 1000000).ToString & ".bmp")
-
-        bBitmap.Save(strTempDirectory, System.Drawing.Imaging.ImageFormat.Bmp)
-
-        ' Passing RecLineWidth scales the image to the full receipt line, centred.
-        ppPrinter.PrintBitmap(PrinterStation.Receipt, strTempDirectory, ppPrinter.RecLineWidth, PosPrinter.PrinterBitmapCenter)
-
-        If ppPrinter.CapRecPaperCut Then
-          ' Feeds RecLinesToPaperCut blank lines so the printed image clears the cutter before
-          ' the cut.
-          For iLine = 0 To (ppPrinter.RecLinesToPaperCut - 1)
-            ppPrinter.PrintNormal(PrinterStation.Receipt, vbCrLf)
-          Next
-
-          ' CutPaper takes a percentage, so 95 requests a partial cut instead of a full one.
-          ppPrinter.CutPaper(95)
-        End If
-
-        File.Delete(strTempDirectory)
-      End If
-
-      ppPrinter.Release()
-      ppPrinter.Close()
+        ppPrinter.Release()
+      Finally
+        ' Close also releases a device that is still claimed.
+        ppPrinter.Close()
+      End Try
     End If
   End Sub
 
@@ -568,40 +578,46 @@ Public Class ReceiptPrinter
 
     If Not ppPrinter Is Nothing Then
       ppPrinter.Open()
-      ppPrinter.Claim(1000)
-      ppPrinter.DeviceEnabled = True
+      Try
+        ppPrinter.Claim(1000)
+        ppPrinter.DeviceEnabled = True
 
-      If ppPrinter.CapRecBitmap Then
-        Dim strTempDirectory As String = Path.Combine(Path.GetTempPath, "Rennovel")
+        If ppPrinter.CapRecBitmap Then
+          Dim strTempDirectory As String = Path.Combine(Path.GetTempPath, "Rennovel")
 
-        If Not Directory.Exists(strTempDirectory) Then
-          Directory.CreateDirectory(strTempDirectory)
+          If Not Directory.Exists(strTempDirectory) Then
+            Directory.CreateDirectory(strTempDirectory)
+          End If
+
+          ' The token becomes the file name, so it must contain only characters valid in a file
+          ' name.
+          strTempDirectory = Path.Combine(strTempDirectory, strToken & ".bmp")
+
+          Try
+            ' Rendered at RecLineWidth, so PrintBitmap below needs no scaling.
+            Using bBitmap As Bitmap = ReceiptFormat.RenderReceptBitmap(ppPrinter.RecLineWidth, strToken, tmeTenderMode, decTender, decPoints, False)
+              bBitmap.Save(strTempDirectory, System.Drawing.Imaging.ImageFormat.Bmp)
+            End Using
+
+            ppPrinter.PrintBitmap(PrinterStation.Receipt, strTempDirectory, ppPrinter.RecLineWidth, PosPrinter.PrinterBitmapCenter)
+
+            If ppPrinter.CapRecPaperCut Then
+              For iLine = 0 To (ppPrinter.RecLinesToPaperCut - 1)
+                ppPrinter.PrintNormal(PrinterStation.Receipt, vbCrLf)
+              Next
+
+              ppPrinter.CutPaper(95)
+            End If
+          Finally
+            File.Delete(strTempDirectory)
+          End Try
         End If
 
-        ' The token becomes the file name, so it must contain only characters valid in a file
-        ' name.
-        strTempDirectory = Path.Combine(strTempDirectory, strToken & ".bmp")
-
-        ' Rendered at RecLineWidth, so PrintBitmap below needs no scaling.
-        Using bBitmap As Bitmap = ReceiptFormat.RenderReceptBitmap(ppPrinter.RecLineWidth, strToken, tmeTenderMode, decTender, decPoints, False)
-          bBitmap.Save(strTempDirectory, System.Drawing.Imaging.ImageFormat.Bmp)
-        End Using
-
-        ppPrinter.PrintBitmap(PrinterStation.Receipt, strTempDirectory, ppPrinter.RecLineWidth, PosPrinter.PrinterBitmapCenter)
-
-        If ppPrinter.CapRecPaperCut Then
-          For iLine = 0 To (ppPrinter.RecLinesToPaperCut - 1)
-            ppPrinter.PrintNormal(PrinterStation.Receipt, vbCrLf)
-          Next
-
-          ppPrinter.CutPaper(95)
-        End If
-
-        File.Delete(strTempDirectory)
-      End If
-
-      ppPrinter.Release()
-      ppPrinter.Close()
+        ppPrinter.Release()
+      Finally
+        ' Close also releases a device that is still claimed.
+        ppPrinter.Close()
+      End Try
     End If
   End Sub
 
@@ -613,6 +629,7 @@ Public Class ReceiptPrinter
     End If
 
     pdDoc.Print()
+    pdDoc.Dispose()
   End Sub
 
   Private Shared Sub PrintRaw(ByVal rpdwDevice As ReceiptPrinterDeviceRaw, ByVal strToken As String, ByVal tmeTenderMode As TenderModeEnum, ByVal decTender As Decimal, ByVal decPoints As Decimal)

@@ -1,7 +1,8 @@
 ' Stand-in for POS for .NET (Microsoft.PointOfService), which NuGet does not serve. It lists one
 ' simulated receipt printer and keeps what it is asked to print in the folder PosPrinter.Folder
 ' (the system temp folder's PosPrinter): each bitmap as a .bmp scaled to the width it is printed
-' at, and a line a command in journal.txt. Only the members that src/ReceiptPrinter.vb calls.
+' at, and a line a command in journal.txt. A claim is exclusive, as on a real device. Only the
+' members that src/ReceiptPrinter.vb calls.
 Imports System.Collections.Generic
 Imports System.Drawing
 Imports System.IO
@@ -44,6 +45,8 @@ Namespace Global.Microsoft.PointOfService
         Private m_blnOpen As Boolean
         Private m_blnClaimed As Boolean
         Private m_blnEnabled As Boolean
+        ' The instance that holds the device; a claim is exclusive, as on a real device.
+        Private Shared ms_ppOwner As PosPrinter
 
         Public Shared ReadOnly Property Folder As String
             Get
@@ -72,10 +75,13 @@ Namespace Global.Microsoft.PointOfService
 
         Public Sub Claim(ByVal intTimeout As Integer)
             If Not m_blnOpen Then Throw New InvalidOperationException("The device is not open.")
+            If ms_ppOwner IsNot Nothing AndAlso ms_ppOwner IsNot Me Then Throw New TimeoutException("The device is claimed by another instance.")
+            ms_ppOwner = Me
             m_blnClaimed = True
         End Sub
 
         Public Sub Release()
+            If ms_ppOwner Is Me Then ms_ppOwner = Nothing
             m_blnEnabled = False
             m_blnClaimed = False
         End Sub

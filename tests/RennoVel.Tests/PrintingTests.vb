@@ -42,10 +42,13 @@ Public Class PrintingTests
         TestSupport.ResetSettings()
         Dim strTemplate As String = Path.Combine(clsSettings.SettingsFolder, "Templates", "ReceiptEarnPoints.xml")
         Directory.CreateDirectory(Path.GetDirectoryName(strTemplate))
-        File.WriteAllText(strTemplate, "<Receipt><text align=""center"" size=""2"">Thank you</text>" &
-                                       "<box><text>Spent <value source=""dollars"" format=""0.00"" /></text><text>Earned <value source=""points"" format=""0"" /> points</text></box>" &
-                                       "<qrcode width=""0.6"" align=""center"" /></Receipt>")
         Try
+            ' A template that fails to render leaves the printer free for the next voucher.
+            File.WriteAllText(strTemplate, "<Receipt><text size=""big"">Thank you</text></Receipt>")
+            Assert.Throws(Of System.FormatException)(Sub() ReceiptPrinter.PrintVoucher(ReceiptPrinter.GetPrinter(PosPrinter.DeviceName, PrinterType.Opos), "RECEIPT-TOKEN", TenderModeEnum.EarnPoints, 12.5D, 125D))
+            File.WriteAllText(strTemplate, "<Receipt><text align=""center"" size=""2"">Thank you</text>" &
+                                           "<box><text>Spent <value source=""dollars"" format=""0.00"" /></text><text>Earned <value source=""points"" format=""0"" /> points</text></box>" &
+                                           "<qrcode width=""0.6"" align=""center"" /></Receipt>")
             Using bmpReceipt As Bitmap = ReceiptFormat.RenderReceptBitmap(384, "RECEIPT-TOKEN", TenderModeEnum.EarnPoints, 12.5D, 125D, False)
                 Assert.Equal(384, bmpReceipt.Width)
                 Assert.True(bmpReceipt.Height > 230, "the text, the box and the QR code")
