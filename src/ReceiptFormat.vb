@@ -169,9 +169,9 @@ Public Class ReceiptFormat
                                                      CInt(rRect.Width - intBoxOffset * 2), _
                                                      rRect.Height)
 
-        ' Descendants walks every depth, not just direct children. Non-layout names such as
-        ' value elements fall through the Select in ProcessLayoutElement and add no height.
-        For Each xeBoxEntry In xeEntry.Descendants
+        ' Only direct children are laid out here; a nested box lays out its own. Non-layout
+        ' names fall through the Select in ProcessLayoutElement and add no height.
+        For Each xeBoxEntry In xeEntry.Elements
           intYPos = ProcessLayoutElement(xeBoxEntry, gCanvas, rBoxRect, strToken, decTender, decPoints, sngFontSizeBase, intYPos)
         Next
 
@@ -181,7 +181,7 @@ Public Class ReceiptFormat
         ' full stroke inside the margin.
         Using pLine As New Pen(Color.Black, bsStyle.Stroke)
           gCanvas.DrawRectangle(pLine, _
-                                bsStyle.Margin + bsStyle.Stroke / 2, intTopPos + bsStyle.Margin + bsStyle.Stroke / 2, _
+                                rRect.X + bsStyle.Margin + bsStyle.Stroke / 2, intTopPos + bsStyle.Margin + bsStyle.Stroke / 2, _
                                 rRect.Width - (bsStyle.Margin + bsStyle.Stroke) * 2 - 1, _
                                 (intYPos - intTopPos) - (bsStyle.Margin + bsStyle.Stroke) * 2 - 1)
         End Using
@@ -256,8 +256,8 @@ Public Class ReceiptFormat
                 _Family = System.Drawing.FontFamily.GenericSerif
             End Select
           Case "size"
-            ' Single.Parse uses the current culture and throws on text that is not a number.
-            _Size = Single.Parse(xaAttribute.Value)
+            ' Template numbers use a dot, whatever the culture; text that is not a number throws.
+            _Size = Single.Parse(xaAttribute.Value, Globalization.CultureInfo.InvariantCulture)
           Case "style"
             ' Styles are comma-separated and combined with Or. For example, "bold, italic" gives
             ' Bold Or Italic; unknown words are ignored.
@@ -307,7 +307,7 @@ Public Class ReceiptFormat
       For Each xaAttribute In xeEntry.Attributes
         Select Case xaAttribute.Name.LocalName.ToLower
           Case "width"
-            _Width = Single.Parse(DirectCast(xaAttribute, Xml.Linq.XAttribute).Value)
+            _Width = Single.Parse(DirectCast(xaAttribute, Xml.Linq.XAttribute).Value, Globalization.CultureInfo.InvariantCulture)
           Case "src"
             _Source = DirectCast(xaAttribute, Xml.Linq.XAttribute).Value
           Case "align"
@@ -339,7 +339,7 @@ Public Class ReceiptFormat
       For Each xaAttribute In xeEntry.Attributes
         Select Case xaAttribute.Name.LocalName.ToLower
           Case "width"
-            _Width = Single.Parse(DirectCast(xaAttribute, Xml.Linq.XAttribute).Value)
+            _Width = Single.Parse(DirectCast(xaAttribute, Xml.Linq.XAttribute).Value, Globalization.CultureInfo.InvariantCulture)
           Case "align"
             Select Case DirectCast(xaAttribute, Xml.Linq.XAttribute).Value.ToLower
               Case "left"
@@ -404,11 +404,11 @@ Public Class ReceiptFormat
 
         Select Case xaAttribute.Name.LocalName.ToLower
           Case "stroke"
-            _Stroke = Single.Parse(xaAttribute.Value)
+            _Stroke = Single.Parse(xaAttribute.Value, Globalization.CultureInfo.InvariantCulture)
           Case "margin"
-            _Margin = Single.Parse(xaAttribute.Value)
+            _Margin = Single.Parse(xaAttribute.Value, Globalization.CultureInfo.InvariantCulture)
           Case "padding"
-            _Padding = Single.Parse(xaAttribute.Value)
+            _Padding = Single.Parse(xaAttribute.Value, Globalization.CultureInfo.InvariantCulture)
         End Select
 
       Next

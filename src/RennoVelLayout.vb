@@ -67,18 +67,19 @@ Public Class RennoVelLayout
 		End Sub
 
 		''' <summary>
-		''' Accepts "50%", "12px" or a bare number, which is read as pixels.
+		''' Accepts "50%", "12px" or a bare number, which is read as pixels. Numbers use a dot,
+		''' whatever the culture.
 		''' </summary>
 		Public Sub New(strValue As String)
 			If strValue.Trim().EndsWith("%") Then
-				_Value = Single.Parse(strValue.Substring(0, strValue.Length - 1))
+				_Value = Single.Parse(strValue.Substring(0, strValue.Length - 1), Globalization.CultureInfo.InvariantCulture)
 				_Unit = UnitSizeEnum.Percentage
 			Else
 				If strValue.Trim().EndsWith("px") Then
-					_Value = Single.Parse(strValue.Substring(0, strValue.Length - 2))
+					_Value = Single.Parse(strValue.Substring(0, strValue.Length - 2), Globalization.CultureInfo.InvariantCulture)
 					_Unit = UnitSizeEnum.Pixel
 				Else
-					_Value = Single.Parse(strValue)
+					_Value = Single.Parse(strValue, Globalization.CultureInfo.InvariantCulture)
 					_Unit = UnitSizeEnum.Pixel
 				End If
 			End If

@@ -62,13 +62,13 @@ Public Class Transaction
             Case Else
                 _TransactionStatus = TransactionStatusEnum.Unknown
         End Select
-        ' Both DateTime.Parse and Decimal.Parse below use the current culture and throw on text
-        ' they cannot read.
+        ' DateTime.Parse below uses the current culture, while the amount is read with the
+        ' service's dot decimal whatever the culture; both throw on text they cannot read.
         _TransactionTimestamp = DateTime.Parse(mgoorOrder.created_at)
         ' Expiry is midnight at the start of the seventh day after the order's date, e.g. an order
         ' at 18:00 expires 6 days 6 hours later.
         _Expiry = TransactionTimestamp.Date.AddDays(7)
-        _Amount = Decimal.Parse(mgoorOrder.amount)
+        _Amount = Decimal.Parse(mgoorOrder.amount, Globalization.CultureInfo.InvariantCulture)
         _Token = mgoorOrder.token
         If mgoorOrder.refund_id.HasValue Then
             _RefundOfTransactionID = mgoorOrder.refund_id.Value
@@ -108,7 +108,7 @@ Public Class Transaction
         End Select
         _TransactionTimestamp = DateTime.Parse(moorOrder.created_at)
         _Expiry = TransactionTimestamp.Date.AddDays(7)
-        _Amount = Decimal.Parse(moorOrder.amount)
+        _Amount = Decimal.Parse(moorOrder.amount, Globalization.CultureInfo.InvariantCulture)
         _Token = moorOrder.token
         If moorOrder.refund_id.HasValue Then
             _RefundOfTransactionID = moorOrder.refund_id.Value

@@ -66,6 +66,29 @@ Public Class PrintingTests
     End Sub
 
     <Fact>
+    Public Sub ReceiptLaysOutANestedBoxOnceAndReadsDotDecimalsInAnyCulture()
+        Dim strTemplate As String = Path.Combine(clsSettings.SettingsFolder, "Templates", "ReceiptEarnPoints.xml")
+        Directory.CreateDirectory(Path.GetDirectoryName(strTemplate))
+        Dim fHeight As Func(Of String, Integer) = Function(strXml)
+                                                      File.WriteAllText(strTemplate, strXml)
+                                                      Using bmpReceipt As Bitmap = ReceiptFormat.RenderReceptBitmap(384, "T", TenderModeEnum.EarnPoints, 1D, 1D, False)
+                                                          Return bmpReceipt.Height
+                                                      End Using
+                                                  End Function
+        Dim ciCulture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Try
+            ' The inner box adds its inset (3) above and below the text, and no second copy of it.
+            Assert.Equal(fHeight("<Receipt><box><text>Hi</text></box></Receipt>") + 6, fHeight("<Receipt><box><box><text>Hi</text></box></box></Receipt>"))
+            Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+            Assert.Equal(192, fHeight("<Receipt><qrcode width=""0.5"" /></Receipt>"))
+            Assert.Equal(12.5D, New Transaction(New MerchantOrdersOrderResponse With {.order_type = "counter", .amount = "12.50", .created_at = Date.Now}).Amount)
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = ciCulture
+            File.Delete(strTemplate)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub RawPrinterGetsEscPosRasterAndTheRawCut()
         TestSupport.ResetSettings()
         Settings.RawPrintCutDots = 33
