@@ -414,6 +414,7 @@ Public Class RennoVelLayout
 					cmImage.Matrix33 = 0.2
 					iaImageAttributes.SetColorMatrix(cmImage, ColorMatrixFlag.Default, ColorAdjustType.Bitmap)
 					gGraphics.DrawImage(bTarget, rElementRect, 0, 0, bTarget.Width, bTarget.Height, GraphicsUnit.Pixel, iaImageAttributes)
+					iaImageAttributes.Dispose()
 					Using pRect As Pen = New Pen(Color.Yellow)
 						gGraphics.DrawRectangle(pRect, rElementRect)
 					End Using
@@ -696,8 +697,9 @@ Public Class RennoVelLayout
 				Throw New ApplicationException("Data source element """ + Source + """ not found.")
 			End If
 			Dim objValue As Object = dicSource(Source)
-			' The format string is applied to numeric and DateTime values, while a string value is
-			' returned unchanged. For example, a Decimal 12.5 with format "0.00" gives "12.50".
+			' The format string is applied to numeric, DateTime and other formattable values, while a
+			' string value, or one that takes no format, is returned as its text. For example, a
+			' Decimal 12.5 with format "0.00" gives "12.50".
 			If Format IsNot Nothing Then
 				If TypeOf objValue Is Decimal Then
 					Return CType(objValue, Decimal).ToString(Format)
@@ -714,7 +716,7 @@ Public Class RennoVelLayout
 				ElseIf TypeOf objValue Is String Then
 					Return CType(objValue, String)
 				Else
-					Return dicSource(Source).ToString()(Format)
+					Return If(TypeOf objValue Is IFormattable, CType(objValue, IFormattable).ToString(Format, Nothing), objValue.ToString())
 				End If
 			Else
 				Return dicSource(Source).ToString()
@@ -1158,9 +1160,9 @@ Public Class RennoVelLayout
 				For Each leEntry As LayoutElement In m_lstElements
 					leEntry.Draw(gGraphics, lpParams, dicSource)
 				Next
-				' An empty layout leaves the height at zero, and Bitmap rejects a zero height with
-				' an ArgumentException.
-				sngHeight = CInt(Math.Ceiling(lpParams.AreaStartY))
+				' An empty layout leaves the height at zero, which Bitmap rejects, so the image is at
+				' least one pixel high.
+				sngHeight = Math.Max(1, CInt(Math.Ceiling(lpParams.AreaStartY)))
 			End Using
 		End Using
 

@@ -167,10 +167,11 @@ Public Class TemplateFiles
         ' named App, "Order.xslt" is looked up as "App.Order.xslt".
         Dim strManifestResourceName As String = Assembly.GetExecutingAssembly().GetName().Name & "." & strResource
         ' The check comes first because GetManifestResourceStream returns Nothing for a name it
-        ' does not know.
+        ' does not know. The check ignores case, so the stream is opened under the resource's own
+        ' name.
         If DoesResourceExist(strManifestResourceName) Then
             Dim msResult As New MemoryStream()
-            Using sResource As Stream = Assembly.GetExecutingAssembly.GetManifestResourceStream(Assembly.GetExecutingAssembly().GetName().Name & "." & strResource)
+            Using sResource As Stream = Assembly.GetExecutingAssembly.GetManifestResourceStream(Array.Find(ResourceNames, Function(strName) strName.Equals(strManifestResourceName, StringComparison.OrdinalIgnoreCase)))
                 sResource.CopyTo(msResult)
                 sResource.Close()
             End Using

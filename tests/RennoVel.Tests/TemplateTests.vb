@@ -16,6 +16,22 @@ Public Class TemplateTests
             Assert.NotNull(rResult)
             Assert.Equal(Transaction.SampleTransaction.Token, rResult.Text)
         End Using
+        ' Template names are found whatever their case, as FileExists finds them.
+        Assert.True(TemplateFiles.FileExists(strLayout.ToLowerInvariant()))
+        Assert.NotNull(TemplateFiles.Load(strLayout.ToLowerInvariant()))
+    End Sub
+
+    <Fact>
+    Public Sub LayoutValueOfAnyFormattableTypeTakesItsFormat()
+        ' A string value is shown as it is, so a Short 7 with format "000" must look like "007".
+        Dim lyaLayout As RennoVelLayout = RennoVelLayout.LoadFromString("<Layout><text>Visits <value source=""Visits"" format=""000"" /></text></Layout>")
+        Dim fPng As Func(Of Object, Byte()) = Function(objVisits)
+                                                  Using bmpLayout As Bitmap = lyaLayout.Render(512, New Dictionary(Of String, Object) From {{"Visits", objVisits}}), msPng As New MemoryStream()
+                                                      bmpLayout.Save(msPng, Imaging.ImageFormat.Png)
+                                                      Return msPng.ToArray()
+                                                  End Using
+                                              End Function
+        Assert.Equal(fPng("007"), fPng(CShort(7)))
     End Sub
 
     <Fact>
