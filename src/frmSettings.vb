@@ -389,10 +389,10 @@ Public Class frmSettings
         ' For example, 02:30 becomes 150.
         Settings.OperatorTimeOutSeconds = CInt(dtpTimeout.Value.TimeOfDay.TotalSeconds)
         Settings.AdministratorPasswordRequired = cbAdminPassRequired.Checked
-        ' The placeholder left untouched keeps the existing hash. Any other text is hashed and
-        ' replaces it.
+        ' The placeholder left untouched keeps the existing hash. Empty boxes leave no password,
+        ' and any other text is hashed and replaces it.
         If txtAdminPassword1.Text <> New String(Chr(255), 10) Then
-            Settings.AdministratorPasswordHash = Crypto.SHA256(txtAdminPassword1.Text)
+            Settings.AdministratorPasswordHash = If(txtAdminPassword1.Text.Length = 0, "", Crypto.SHA256(txtAdminPassword1.Text))
         End If
 
         Settings.CustomerQrEnable = cbCustQrEnable.Checked

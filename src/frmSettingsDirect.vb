@@ -32,14 +32,15 @@ Public Class frmSettingsDirect
     End Sub
 
     ''' <summary>
-    ''' Cancel skips this, leaving the properties as the caller set them.
+    ''' Cancel skips this, leaving the properties as the caller set them. A list with nothing
+    ''' selected leaves its property as the caller set it too.
     ''' </summary>
     Private Sub butOk_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butOk.Click
-        ComPort = cbComPort.SelectedItem
-        BaudRate = Integer.Parse(cbBaud.SelectedItem)
-        Parity = [Enum].Parse(GetType(System.IO.Ports.Parity), cbParity.SelectedItem)
-        DataBits = Integer.Parse(cbDataBits.SelectedItem)
-        StopBits = [Enum].Parse(GetType(System.IO.Ports.StopBits), cbStopBits.SelectedItem)
+        If cbComPort.SelectedItem IsNot Nothing Then ComPort = cbComPort.SelectedItem
+        If cbBaud.SelectedItem IsNot Nothing Then BaudRate = Integer.Parse(cbBaud.SelectedItem)
+        If cbParity.SelectedItem IsNot Nothing Then Parity = [Enum].Parse(GetType(System.IO.Ports.Parity), cbParity.SelectedItem)
+        If cbDataBits.SelectedItem IsNot Nothing Then DataBits = Integer.Parse(cbDataBits.SelectedItem)
+        If cbStopBits.SelectedItem IsNot Nothing Then StopBits = [Enum].Parse(GetType(System.IO.Ports.StopBits), cbStopBits.SelectedItem)
         WidthDots = Convert.ToInt32(nudWidth.Value)
         CutDots = Convert.ToInt32(nudCut.Value)
     End Sub

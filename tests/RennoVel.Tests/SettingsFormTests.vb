@@ -30,12 +30,25 @@ Public Class SettingsFormTests
             fSettings.Show()
             Assert.IsType(Of ReceiptPrinter.ReceiptPrinterDeviceDirect)(fSettings.cbPrinter.SelectedItem)
         End Using
+        ' A stored value missing from its list stays as it was when OK is pressed.
+        Using fDirect As New frmSettingsDirect With {.ComPort = "COM9", .BaudRate = 0, .DataBits = 8, .WidthDots = 512}
+            fDirect.Show()
+            Ui.ClickOn(Ui.Find(Of Button)(fDirect, "butOk"))
+            Assert.Equal("COM9", fDirect.ComPort)
+            Assert.Equal(0, fDirect.BaudRate)
+        End Using
     End Sub
 
     <Fact>
     Public Sub OkSavesTheChangesAndTheHashedPasswordWhileCancelDoesNot()
         TestSupport.ResetSettings()
         Settings.SaveSettings()
+        ' OK with no password typed sets none.
+        Using fSettings As New frmSettings
+            fSettings.Show()
+            Ui.ClickOn(Ui.Find(Of Button)(fSettings, "butOk"))
+        End Using
+        Assert.Equal("", Settings.AdministratorPasswordHash)
         Using fSettings As New frmSettings
             fSettings.Show()
             fSettings.txtEmailServer.Text = "cancelled.example"
