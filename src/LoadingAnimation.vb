@@ -76,6 +76,8 @@ Public Class LoadingAnimation
     End Sub
 
     Private Sub QrCodeDisplay_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
+        ' A control with no area, e.g. on a minimised form, keeps its buffer until it has one.
+        If ClientSize.Width = 0 OrElse ClientSize.Height = 0 Then Return
         If m_bBackBuffer Is Nothing Then
             m_bBackBuffer = New Drawing.Bitmap(ClientSize.Width, ClientSize.Height, Imaging.PixelFormat.Format24bppRgb)
             UpdateBackBuffer()
@@ -114,7 +116,7 @@ Public Class LoadingAnimation
     End Sub
 
     Private Sub UpdateBackBuffer()
-        Dim m As New Matrix
+        Dim m As Matrix
         ' Resets the step after NumBars has been lowered below it.
         If m_intAnimationStep > m_intNumBars Then m_intAnimationStep = 0I
         Dim intStep As Integer
@@ -151,11 +153,13 @@ Public Class LoadingAnimation
                         ' With 12 bars at step 2, bar 3 sits at 90 + 60 = 150 degrees.
                         m.Rotate(CSng(intStep) / CSng(m_intNumBars) * 360.0! + CSng(m_intAnimationStep) / CSng(m_intNumBars) * 360.0!)
                         g.Transform = m
+                        m.Dispose()
                         g.FillPath(s, pBarShape)
                     End Using
                 Next intStep
             End Using
         End If
+        pBarShape.Dispose()
     End Sub
 
 #End Region

@@ -74,7 +74,8 @@ Public Class QrCodeDisplay
     End Sub
 
     ''' <summary>
-    ''' When there is no text or no writer, this returns a plain white bitmap of client size.
+    ''' When there is no text or no writer, this returns a plain white bitmap of client size, or
+    ''' Nothing while the client area is empty, which OnPaint clears to white.
     ''' </summary>
     Private Function CreateBitmap() As Bitmap
         If m_bwBarcode IsNot Nothing AndAlso m_strQrCodeData IsNot Nothing AndAlso m_strQrCodeData.Length > 0 Then
@@ -82,6 +83,8 @@ Public Class QrCodeDisplay
             m_qceoOptions.Width = ClientSize.Width
             m_qceoOptions.Height = ClientSize.Height
             Return m_bwBarcode.Write(m_strQrCodeData)
+        ElseIf ClientSize.Width = 0 OrElse ClientSize.Height = 0 Then
+            Return Nothing
         Else
             Dim bBackBuffer As New Bitmap(ClientSize.Width, ClientSize.Height, Imaging.PixelFormat.Format24bppRgb)
             Using g As Graphics = Graphics.FromImage(bBackBuffer)

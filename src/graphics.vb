@@ -56,9 +56,9 @@ Public Function ModulateBrightness(cColor As Color, sngAmount As Single) As Colo
     sngG = cColor.G / 255
     sngB = cColor.B / 255
 
-    sngR = Math.Max(Math.Min(sngR * (sngAmount - 1), 1.0), 0.0)
-    sngG = Math.Max(Math.Min(sngG * (sngAmount - 1), 1.0), 0.0)
-    sngB = Math.Max(Math.Min(sngB * (sngAmount - 1), 1.0), 0.0)
+    sngR = Math.Max(Math.Min(sngR * sngAmount, 1.0), 0.0)
+    sngG = Math.Max(Math.Min(sngG * sngAmount, 1.0), 0.0)
+    sngB = Math.Max(Math.Min(sngB * sngAmount, 1.0), 0.0)
 
     Return Color.FromArgb(CInt(sngR * 255), CInt(sngG * 255), CInt(sngB * 255))
 
