@@ -183,9 +183,9 @@ Public Class ArrowButton
                     rtTextRect = New RectangleF(oEndOfArrow, BORDER_RADIUS, bmpControlImage.Width - BORDER_RADIUS - oEndOfArrow, bmpControlImage.Height - BORDER_RADIUS - BORDER_RADIUS)
 
                 Case ArrowDirectionEnum.Right
-                    ' Example: height 40 gives 20 - 3.54 = 16.46. The right corner arcs are
-                    ' centred at Width minus this value.
-                    Dim oStartOfEndOfArrow As Single = fVerticalCenter - angleMargin
+                    ' Example: height 40 gives 20 + 3.54 = 23.54. The right corner arcs are
+                    ' centred at Width minus this value, mirroring the Left case.
+                    Dim oStartOfEndOfArrow As Single = fVerticalCenter + angleMargin
                     Dim arcArrow As ArcResult = CalculateArc(bmpControlImage.Width - BORDER_RADIUS_POINT, fVerticalCenter, BORDER_RADIUS_POINT, -45, 90)
                     Dim arcBottomRight As ArcResult = CalculateArc(bmpControlImage.Width - oStartOfEndOfArrow, bmpControlImage.Height - BORDER_RADIUS, BORDER_RADIUS, 45, 45)
                     Dim arcBottomLeft As ArcResult = CalculateArc(BORDER_RADIUS, bmpControlImage.Height - BORDER_RADIUS, BORDER_RADIUS, 90, 90)
@@ -203,7 +203,7 @@ Public Class ArrowButton
                     arcTopRight.Add(gpGraphicsPath)
                     gpGraphicsPath.AddLine(arcTopRight.EndPoint, arcArrow.StartPoint)
 
-                    ' Example: 120 x 40 gives x 10, width 120 - 10 - 16.46 = 93.54, height 20.
+                    ' Example: 120 x 40 gives x 10, width 120 - 10 - 23.54 = 86.46, height 20.
                     rtTextRect = New RectangleF(BORDER_RADIUS, BORDER_RADIUS, bmpControlImage.Width - BORDER_RADIUS - oStartOfEndOfArrow, bmpControlImage.Height - BORDER_RADIUS - BORDER_RADIUS)
 
                 ' None, and any value outside the enum, draws a plain rounded rectangle with all
@@ -238,6 +238,7 @@ Public Class ArrowButton
                     g.FillPath(sbrButtonFill, gpGraphicsPath)
                 End Using
             End If
+            gpGraphicsPath.Dispose()
 
             ' Controls no taller than 2 * BORDER_RADIUS (20 pixels), or too narrow for the text
             ' area, get no text.

@@ -234,6 +234,8 @@ Public Class LAWebService
             Catch ex As Exception
                 Throw New Exception("Web service returned error: HTTP/" & wsrResponse.StatusCode)
             End Try
+            ' An empty body parses to Nothing.
+            If crResponse Is Nothing Then Throw New Exception("Web service returned error: HTTP/" & wsrResponse.StatusCode)
             Throw New LAException(crResponse)
 
         ElseIf wsrResponse.StatusCode >= 500 And wsrResponse.StatusCode < 600 Then
@@ -243,6 +245,7 @@ Public Class LAWebService
             Catch ex As Exception
                 Throw New Exception("Web service returned error: HTTP/" & wsrResponse.StatusCode)
             End Try
+            If ceResponse Is Nothing Then Throw New Exception("Web service returned error: HTTP/" & wsrResponse.StatusCode)
             Throw New LAException(ceResponse)
         End If
     End Sub

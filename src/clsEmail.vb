@@ -84,6 +84,8 @@ Friend Class clsEmail
 			' set back to original value
 			Net.ServicePointManager.ServerCertificateValidationCallback = rvccCallback
 		End SyncLock
+		smSmtp.Dispose()
+		mmMail.Dispose()
 	End Sub
 	''' <summary>
 	''' Every setting is passed in rather than read from Settings, and no template is used.
@@ -114,5 +116,7 @@ Friend Class clsEmail
 			' set back to original value
 			Net.ServicePointManager.ServerCertificateValidationCallback = rvccCallback
 		End SyncLock
+		smSmtp.Dispose()
+		mmMail.Dispose()
 	End Sub
 End Class

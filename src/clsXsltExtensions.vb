@@ -196,6 +196,7 @@ Public Class clsXsltExtensions
 
         Dim ms As MemoryStream = New MemoryStream()
         bmImage.Save(ms, Imaging.ImageFormat.Png)
+        bmImage.Dispose()
         ' Rewinds the stream so the Attachment reads the PNG from the start.
         ms.Position = 0
 

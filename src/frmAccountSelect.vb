@@ -225,6 +225,7 @@ Public Class frmAccountSelect
                 gCanvas.FillPath(sbColor, gpOutside)
 
             End Using
+            gpOutside.Dispose()
 
         End Sub
 

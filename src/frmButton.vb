@@ -210,8 +210,8 @@ Public Class frmButton
 			' AC_SRC_ALPHA
 			blend.AlphaFormat = 1
 			' ULW_ALPHA
-			Win32.UpdateLayeredWindow(Me.Handle(), screenDc, newLocation, newSize, inMemoryDc, sourceLocation, 0, _
-				blend, 2)
+			If Not Win32.UpdateLayeredWindow(Me.Handle(), screenDc, newLocation, newSize, inMemoryDc, sourceLocation, 0, _
+				blend, 2) Then Return False
 
 			Return True
 		Catch ex As System.Exception

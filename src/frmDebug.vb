@@ -16,6 +16,10 @@ Public Class frmDebug
         lblBalance.Text = String.Format("Current balance: {0}", m_asAccount.AccountBalance)
     End Sub
 
+    Private Sub frmDebug_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+        RemoveHandler m_asAccount.BalanceChanged, AddressOf BalaceChanged
+    End Sub
+
     Private Sub butSettings_Click(sender As Object, e As EventArgs) Handles butSettings.Click
         Using f As New frmSettings
             f.ShowDialog()
@@ -205,7 +209,7 @@ Public Class frmDebug
         New XDocument(New XElement("Voucher",
                             New XElement("Token", moorOrder.token),
                             New XElement("MoneySpent", moorOrder.amount),
-                            New XElement("PointsEarned", moorOrder.points_earned),
+                            New XElement("PointsEarned", moorOrder.customer_earned),
                             New XElement("PointsSpent", moorOrder.customer_paid),
                             New XElement("Link", strLink))))
 

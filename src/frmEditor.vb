@@ -66,6 +66,8 @@ Partial Public Class frmEditor
                         Me.Close()
                     End If
                 Case MsgBoxResult.No
+                    ' The changes are dropped, so closing does not ask again.
+                    m_blnModified = False
                     Me.Close()
                 Case MsgBoxResult.Cancel
             End Select

@@ -80,7 +80,7 @@ Public Class frmSettingsPaper
                 End If
             End If
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Test Print")
         End Try
 
     End Sub

@@ -1183,6 +1183,12 @@ Public Class frmTender
                     m_abTenderCancel = Nothing
                     m_abQuery1 = Nothing
                     m_abQuery2 = Nothing
+                    m_abQrAbort = Nothing
+                    m_abQrCheck = Nothing
+                    m_abQrEmail = Nothing
+                    m_abQrPrint = Nothing
+                    m_abQrSms = Nothing
+                    m_abCompleteClose = Nothing
 
                     m_tOperationThread.Abort()
                     m_tOperationThread.Join()
@@ -1192,6 +1198,12 @@ Public Class frmTender
 
                     m_areQueryComplete.Dispose()
                     m_areQueryComplete = Nothing
+
+                    m_areQrComplete.Dispose()
+                    m_areQrComplete = Nothing
+
+                    m_areComplete.Dispose()
+                    m_areComplete = Nothing
 
                 End If
 
