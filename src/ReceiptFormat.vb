@@ -8,7 +8,7 @@ Imports ZXing.QrCode
 
 Public Class ReceiptFormat
 
-  Public Shared Function RenderReceptBitmap(ByVal intWidth As Integer, _
+  Public Shared Function RenderReceiptBitmap(ByVal intWidth As Integer, _
                                             ByVal strToken As String, _
                                             ByVal tmeTenderMode As TenderModeEnum, _
                                             ByVal decTenderAmount As Decimal, _

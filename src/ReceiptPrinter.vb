@@ -433,11 +433,11 @@ Public Class ReceiptPrinter
 #Region "Print Bitmap"
 
   ''' <summary>
-  ''' The Using disposes the bitmap that ThreasholdBitmap returns. Devices of no matching type
+  ''' The Using disposes the bitmap that ThresholdBitmap returns. Devices of no matching type
   ''' print nothing.
   ''' </summary>
   Public Shared Sub PrintBitmap(ByVal rpdDevice As ReceiptPrinterDevice, ByVal bBitmap As Bitmap)
-    Using b As Bitmap = ThreasholdBitmap(bBitmap)
+    Using b As Bitmap = ThresholdBitmap(bBitmap)
       If TypeOf rpdDevice Is ReceiptPrinterDeviceOpos Then
         PrintBitmapOpos(rpdDevice, b)
       ElseIf TypeOf rpdDevice Is ReceiptPrinterDeviceWindows Then
@@ -595,7 +595,7 @@ Public Class ReceiptPrinter
 
           Try
             ' Rendered at RecLineWidth, so PrintBitmap below needs no scaling.
-            Using bBitmap As Bitmap = ReceiptFormat.RenderReceptBitmap(ppPrinter.RecLineWidth, strToken, tmeTenderMode, decTender, decPoints, False)
+            Using bBitmap As Bitmap = ReceiptFormat.RenderReceiptBitmap(ppPrinter.RecLineWidth, strToken, tmeTenderMode, decTender, decPoints, False)
               bBitmap.Save(strTempDirectory, System.Drawing.Imaging.ImageFormat.Bmp)
             End Using
 
@@ -634,7 +634,7 @@ Public Class ReceiptPrinter
 
   Private Shared Sub PrintRaw(ByVal rpdwDevice As ReceiptPrinterDeviceRaw, ByVal strToken As String, ByVal tmeTenderMode As TenderModeEnum, ByVal decTender As Decimal, ByVal decPoints As Decimal)
     Using rp As New RawPrint(rpdwDevice.Name)
-      Using bBitmap As Bitmap = ReceiptFormat.RenderReceptBitmap(Settings.RawPrintWidthDots, strToken, tmeTenderMode, decTender, decPoints, False)
+      Using bBitmap As Bitmap = ReceiptFormat.RenderReceiptBitmap(Settings.RawPrintWidthDots, strToken, tmeTenderMode, decTender, decPoints, False)
         rp.PrintImage(bBitmap)
       End Using
 
@@ -644,7 +644,7 @@ Public Class ReceiptPrinter
 
   Private Shared Sub PrintDirect(ByVal strToken As String, ByVal tmeTenderMode As TenderModeEnum, ByVal decTender As Decimal, ByVal decPoints As Decimal)
     Using dp As New DirectPrint(Settings.DirectPrintComPort, Settings.DirectPrintBaudRate, Settings.DirectPrintParity, Settings.DirectPrintDataBits, Settings.DirectPrintStopBits)
-      Using bBitmap As Bitmap = ReceiptFormat.RenderReceptBitmap(Settings.DirectPrintWidthDots, strToken, tmeTenderMode, decTender, decPoints, False)
+      Using bBitmap As Bitmap = ReceiptFormat.RenderReceiptBitmap(Settings.DirectPrintWidthDots, strToken, tmeTenderMode, decTender, decPoints, False)
         dp.PrintImage(bBitmap)
       End Using
 
@@ -657,7 +657,7 @@ Public Class ReceiptPrinter
   ''' </summary>
   Public Shared Sub PrintRaw(ByVal rpdwDevice As ReceiptPrinterDeviceRaw, ByVal strToken As String, ByVal tmeTenderMode As TenderModeEnum, ByVal decTender As Decimal, ByVal decPoints As Decimal, intWidthDots As Integer, intCutDots As Integer)
     Using rp As New RawPrint(rpdwDevice.Name)
-      Using bBitmap As Bitmap = ReceiptFormat.RenderReceptBitmap(intWidthDots, strToken, tmeTenderMode, decTender, decPoints, False)
+      Using bBitmap As Bitmap = ReceiptFormat.RenderReceiptBitmap(intWidthDots, strToken, tmeTenderMode, decTender, decPoints, False)
         rp.PrintImage(bBitmap)
       End Using
 
@@ -671,7 +671,7 @@ Public Class ReceiptPrinter
   ''' </summary>
   Public Shared Sub PrintDirect(ByVal strToken As String, ByVal tmeTenderMode As TenderModeEnum, ByVal decTender As Decimal, ByVal decPoints As Decimal, ByVal strComPort As String, ByVal intBaudRate As Integer, ByVal pParity As Parity, ByVal intDataBits As Integer, ByVal sbStopBits As StopBits, intWidthDots As Integer, intCutDots As Integer)
     Using dp As New DirectPrint(strComPort, intBaudRate, pParity, intDataBits, sbStopBits)
-      Using bBitmap As Bitmap = ReceiptFormat.RenderReceptBitmap(intWidthDots, strToken, tmeTenderMode, decTender, decPoints, False)
+      Using bBitmap As Bitmap = ReceiptFormat.RenderReceiptBitmap(intWidthDots, strToken, tmeTenderMode, decTender, decPoints, False)
         dp.PrintImage(bBitmap)
       End Using
 

@@ -29,7 +29,7 @@ Partial Class frmButton
         Me.mnuAbout = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator2 = New System.Windows.Forms.ToolStripSeparator()
         Me.mnuExit = New System.Windows.Forms.ToolStripMenuItem()
-        Me.timLogPressTimer = New System.Windows.Forms.Timer(Me.components)
+        Me.timLongPressTimer = New System.Windows.Forms.Timer(Me.components)
         Me.cmsContextMenu.SuspendLayout()
         Me.SuspendLayout()
         '
@@ -62,9 +62,9 @@ Partial Class frmButton
         Me.mnuExit.Size = New System.Drawing.Size(125, 22)
         Me.mnuExit.Text = "E&xit"
         '
-        'timLogPressTimer
+        'timLongPressTimer
         '
-        Me.timLogPressTimer.Interval = 1000
+        Me.timLongPressTimer.Interval = 1000
         '
         'frmButton
         '
@@ -91,5 +91,5 @@ Partial Class frmButton
     Private WithEvents mnuSettings As System.Windows.Forms.ToolStripMenuItem
     Private WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
     Private WithEvents mnuExit As System.Windows.Forms.ToolStripMenuItem
-    Private WithEvents timLogPressTimer As System.Windows.Forms.Timer
+    Private WithEvents timLongPressTimer As System.Windows.Forms.Timer
 End Class

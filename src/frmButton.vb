@@ -40,7 +40,7 @@ Public Class frmButton
 			m_intDownPosY = e.Y
 			m_blnMouseDown = True
 			SetButtonBitmap(My.Resources.Button_Pressed)
-			timLogPressTimer.Enabled = True
+			timLongPressTimer.Enabled = True
 		End If
 	End Sub
 
@@ -50,7 +50,7 @@ Public Class frmButton
 			Math.Abs(e.Y - m_intDownPosY) >= DRAG_START_DISTANCE Then
 				m_blnDragging = True
 				SetButtonBitmap(My.Resources.Button)
-				timLogPressTimer.Enabled = False
+				timLongPressTimer.Enabled = False
 			End If
 		End If
 
@@ -62,7 +62,7 @@ Public Class frmButton
 	Private Sub frmButton_MouseUp(ByVal sender As Object, ByVal e As MouseEventArgs) Handles Me.MouseUp
 		If (e.Button And MouseButtons.Left) <> 0 Then
 
-			timLogPressTimer.Enabled = False
+			timLongPressTimer.Enabled = False
 			If m_blnMouseDown AndAlso Not m_blnDragging Then
 				RaiseEvent CommandDoTender(Me, EventArgs.Empty)
 			End If
@@ -82,8 +82,8 @@ Public Class frmButton
 		End If
 	End Sub
 
-	Private Sub timLogPressTimer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles timLogPressTimer.Tick
-		timLogPressTimer.Enabled = False
+	Private Sub timLongPressTimer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles timLongPressTimer.Tick
+		timLongPressTimer.Enabled = False
 		m_blnMouseDown = False
 		m_blnDragging = False
 		SetButtonBitmap(My.Resources.Button)

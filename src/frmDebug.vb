@@ -12,12 +12,12 @@ Public Class frmDebug
         ' hold at least one entry before the form loads.
         m_asAccount = Settings.Accounts(0)
         ' Subscribing here keeps the balance label current while the form is open.
-        AddHandler m_asAccount.BalanceChanged, AddressOf BalaceChanged
+        AddHandler m_asAccount.BalanceChanged, AddressOf Account_BalanceChanged
         lblBalance.Text = String.Format("Current balance: {0}", m_asAccount.AccountBalance)
     End Sub
 
     Private Sub frmDebug_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
-        RemoveHandler m_asAccount.BalanceChanged, AddressOf BalaceChanged
+        RemoveHandler m_asAccount.BalanceChanged, AddressOf Account_BalanceChanged
     End Sub
 
     Private Sub butSettings_Click(sender As Object, e As EventArgs) Handles butSettings.Click
@@ -143,8 +143,8 @@ Public Class frmDebug
             f.ShowDialog(Me)
         End Using
     End Sub
-    Private Sub BalaceChanged(decNewBalance As Decimal)
-        ' BalaceChanged may be raised off the UI thread, so BeginInvoke queues the label update on
+    Private Sub Account_BalanceChanged(decNewBalance As Decimal)
+        ' BalanceChanged may be raised off the UI thread, so BeginInvoke queues the label update on
         ' the form's thread without blocking the caller. Both branches read AccountBalance when
         ' they run rather than using decNewBalance.
         If InvokeRequired Then

@@ -69,11 +69,11 @@ Public Class frmLogin
     End Class
 
     ''' <summary>
-    ''' Either PinRequred is True or Merchant holds the login result. If neither is set, completion
+    ''' Either PinRequired is True or Merchant holds the login result. If neither is set, completion
     ''' does nothing and the inputs stay locked.
     ''' </summary>
     Private Class Response
-        Public PinRequred As Boolean
+        Public PinRequired As Boolean
         Public Merchant As MerchantSessionsResponse
     End Class
 #End Region
@@ -196,7 +196,7 @@ Public Class frmLogin
             Catch ex As LAException
                 If ex.ErrorCode = "new_device" Then
                     m_bwLogin.ReportProgress(0, "Requesting PIN...")
-                    e.Result = New Response() With {.PinRequred = True}
+                    e.Result = New Response() With {.PinRequired = True}
                 Else
                     ' Any failure other than "new_device" reaches the form only after 3 seconds.
                     ' The worker stays busy for that time, so the form cannot close.
@@ -252,7 +252,7 @@ Public Class frmLogin
         Else
             Dim loginresult As Response = DirectCast(e.Result, Response)
 
-            If loginresult.PinRequred Then
+            If loginresult.PinRequired Then
                 Using f2 = New frmPin()
                     f2.TenderMode = TenderModeEnum.None
                     If f2.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then

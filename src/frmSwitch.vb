@@ -20,9 +20,9 @@ Public Class frmSwitch
 
     Private Sub frmSwitch_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Load reads Account straight away, so a form shown without it set throws here.
-        AddHandler Account.BalanceChanged, AddressOf BalaceChanged
+        AddHandler Account.BalanceChanged, AddressOf Account_BalanceChanged
         ' The refresh runs on a background task. The labels first show the cached values and are
-        ' repainted by BalaceChanged if the account raises BalanceChanged.
+        ' repainted by Account_BalanceChanged if the account raises BalanceChanged.
         MerchantBalance.TriggerBalanceUpdate(Account)
         lblMerchant.Text = Account.StoreName
         lblBalance.Text = String.Format("Current balance: {0}", Account.AccountBalance)
@@ -31,7 +31,7 @@ Public Class frmSwitch
     Private Sub frmSwitch_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
         ' The account outlives this form, so the handler is removed to stop it calling into a
         ' closed form.
-        RemoveHandler Account.BalanceChanged, AddressOf BalaceChanged
+        RemoveHandler Account.BalanceChanged, AddressOf Account_BalanceChanged
     End Sub
 
     Private Sub ibSpendPoints_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ibSpendPoints.Click
@@ -48,11 +48,11 @@ Public Class frmSwitch
 
     Private Delegate Sub BalanceChangedDelegate(ByVal decNewBalance As Decimal)
 
-    Private Sub BalaceChanged(decNewBalance As Decimal)
+    Private Sub Account_BalanceChanged(decNewBalance As Decimal)
         ' BalanceChanged can be raised on a timer or task thread. BeginInvoke moves the update to
         ' the UI thread without blocking the caller.
         If Me.InvokeRequired Then
-            Me.BeginInvoke(New BalanceChangedDelegate(AddressOf BalaceChanged), New Object() {decNewBalance})
+            Me.BeginInvoke(New BalanceChangedDelegate(AddressOf Account_BalanceChanged), New Object() {decNewBalance})
             Exit Sub
         End If
         lblMerchant.Text = Account.StoreName

@@ -66,7 +66,7 @@ End Function
 
 Private Const BITMAP_BINARY_THRESHOLD As Single = 192.0
 
-Public Function ThreasholdBitmap(bInput As Bitmap) As Bitmap
+Public Function ThresholdBitmap(bInput As Bitmap) As Bitmap
 
     Dim bOutput As New Bitmap(bInput.Width, bInput.Height, Imaging.PixelFormat.Format24bppRgb)
     Dim bInputData, bOutputData As Imaging.BitmapData

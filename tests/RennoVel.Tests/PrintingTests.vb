@@ -49,7 +49,7 @@ Public Class PrintingTests
             File.WriteAllText(strTemplate, "<Receipt><text align=""center"" size=""2"">Thank you</text>" &
                                            "<box><text>Spent <value source=""dollars"" format=""0.00"" /></text><text>Earned <value source=""points"" format=""0"" /> points</text></box>" &
                                            "<qrcode width=""0.6"" align=""center"" /></Receipt>")
-            Using bmpReceipt As Bitmap = ReceiptFormat.RenderReceptBitmap(384, "RECEIPT-TOKEN", TenderModeEnum.EarnPoints, 12.5D, 125D, False)
+            Using bmpReceipt As Bitmap = ReceiptFormat.RenderReceiptBitmap(384, "RECEIPT-TOKEN", TenderModeEnum.EarnPoints, 12.5D, 125D, False)
                 Assert.Equal(384, bmpReceipt.Width)
                 Assert.True(bmpReceipt.Height > 230, "the text, the box and the QR code")
                 Assert.Equal("RECEIPT-TOKEN", New BarcodeReader().Decode(bmpReceipt).Text)
@@ -71,7 +71,7 @@ Public Class PrintingTests
         Directory.CreateDirectory(Path.GetDirectoryName(strTemplate))
         Dim fHeight As Func(Of String, Integer) = Function(strXml)
                                                       File.WriteAllText(strTemplate, strXml)
-                                                      Using bmpReceipt As Bitmap = ReceiptFormat.RenderReceptBitmap(384, "T", TenderModeEnum.EarnPoints, 1D, 1D, False)
+                                                      Using bmpReceipt As Bitmap = ReceiptFormat.RenderReceiptBitmap(384, "T", TenderModeEnum.EarnPoints, 1D, 1D, False)
                                                           Return bmpReceipt.Height
                                                       End Using
                                                   End Function
