@@ -75,7 +75,7 @@ Public Class LoadingAnimation
         Me.Invalidate()
     End Sub
 
-    Private Sub QrCodeDisplay_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
+    Private Sub LoadingAnimation_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
         ' A control with no area, e.g. on a minimised form, keeps its buffer until it has one.
         If ClientSize.Width = 0 OrElse ClientSize.Height = 0 Then Return
         If m_bBackBuffer Is Nothing Then
@@ -94,7 +94,7 @@ Public Class LoadingAnimation
     ''' <summary>
     ''' Releases the GDI bitmap; OnPaint then falls back to clearing.
     ''' </summary>
-    Private Sub QrCodeDisplay_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
+    Private Sub LoadingAnimation_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
         If m_bBackBuffer IsNot Nothing Then
             m_bBackBuffer.Dispose()
             m_bBackBuffer = Nothing

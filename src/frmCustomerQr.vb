@@ -54,7 +54,7 @@ Public Class frmCustomerQr
     ''' Child controls report e.X and e.Y relative to themselves. Adding the control's Left and Top
     ''' turns them into form coordinates. This only works while tlpLayout fills the form from (0,0).
     ''' </summary>
-    Private Sub frmButton_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseDown, qcdQrCode.MouseDown, lblQrLine1.MouseDown, lblQrLine2.MouseDown
+    Private Sub frmCustomerQr_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseDown, qcdQrCode.MouseDown, lblQrLine1.MouseDown, lblQrLine2.MouseDown
         Dim intX As Integer
         Dim intY As Integer
 
@@ -73,7 +73,7 @@ Public Class frmCustomerQr
         End If
     End Sub
 
-    Private Sub frmButton_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseMove, qcdQrCode.MouseMove, lblQrLine1.MouseMove, lblQrLine2.MouseMove
+    Private Sub frmCustomerQr_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseMove, qcdQrCode.MouseMove, lblQrLine1.MouseMove, lblQrLine2.MouseMove
         Dim intX As Integer
         Dim intY As Integer
 
@@ -99,7 +99,7 @@ Public Class frmCustomerQr
         End If
     End Sub
 
-    Private Sub frmButton_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseUp, qcdQrCode.MouseUp, lblQrLine1.MouseUp, lblQrLine2.MouseUp
+    Private Sub frmCustomerQr_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseUp, qcdQrCode.MouseUp, lblQrLine1.MouseUp, lblQrLine2.MouseUp
         If (e.Button And MouseButtons.Left) <> 0 Then
             m_blnMouseDown = False
             m_blnDragging = False

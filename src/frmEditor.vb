@@ -23,7 +23,7 @@ Partial Public Class frmEditor
     ''' <summary>
     ''' Render is called directly for an immediate preview rather than waiting for the edit timer.
     ''' </summary>
-    Private Sub frmMain_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmEditor_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Call PopulateData()
         Call NewFile()
         Call Render()

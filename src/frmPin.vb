@@ -131,7 +131,7 @@ Public Class frmPin
     ''' Closing is refused while the worker is busy, so the form cannot close mid-check and the
     ''' completion handler never runs against a closed form.
     ''' </summary>
-    Private Sub frmTender_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+    Private Sub frmPin_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         If Me.m_bwComms.IsBusy Then
             e.Cancel = True
         End If

@@ -1,6 +1,6 @@
 Public Class frmSettingsAccounts
 
-    Private Sub frmAccounts_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmSettingsAccounts_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         lbAccounts.DataSource = Settings.Accounts
     End Sub
 

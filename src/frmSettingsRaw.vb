@@ -2,7 +2,7 @@ Public Class frmSettingsRaw
     Public Property WidthDots As Integer
     Public Property CutDots As Integer
 
-    Private Sub frmSettingsDirect_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmSettingsRaw_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' Set both properties before showing; values outside -10000 to 10000 make Value throw.
         nudWidth.Value = WidthDots
         nudCut.Value = CutDots
