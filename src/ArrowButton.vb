@@ -147,7 +147,7 @@ Public Class ArrowButton
             Dim fVerticalCenter As Single = bmpControlImage.Height / 2
             ' Horizontal inset where the arrow tip arc meets its sides: BORDER_RADIUS_POINT * cos
             ' 45°, that is 5 * 0.7071 ≈ 3.54.
-            Dim angleMargin As Single = (BORDER_RADIUS_POINT * Math.Cos(45 * Math.PI / 180))
+            Dim sngAngleMargin As Single = (BORDER_RADIUS_POINT * Math.Cos(45 * Math.PI / 180))
 
             Dim gpGraphicsPath As New Drawing2D.GraphicsPath(Drawing2D.FillMode.Winding)
             Dim rtTextRect As RectangleF
@@ -156,12 +156,12 @@ Public Class ArrowButton
                 Case ArrowDirectionEnum.Left
                     ' X where the top and bottom left corner arcs sit, past the tip. Example:
                     ' height 40 gives 20 + 3.54 = 23.54.
-                    Dim oEndOfArrow As Single = fVerticalCenter + angleMargin
+                    Dim sngEndOfArrow As Single = fVerticalCenter + sngAngleMargin
                     Dim arcArrow As ArcResult = CalculateArc(BORDER_RADIUS_POINT, fVerticalCenter, BORDER_RADIUS_POINT, 135, 90)
-                    Dim arcTopLeft As ArcResult = CalculateArc(oEndOfArrow, BORDER_RADIUS, BORDER_RADIUS, 225, 45)
+                    Dim arcTopLeft As ArcResult = CalculateArc(sngEndOfArrow, BORDER_RADIUS, BORDER_RADIUS, 225, 45)
                     Dim arcTopRight As ArcResult = CalculateArc(bmpControlImage.Width - BORDER_RADIUS, BORDER_RADIUS, BORDER_RADIUS, -90, 90)
                     Dim arcBottomRight As ArcResult = CalculateArc(bmpControlImage.Width - BORDER_RADIUS, bmpControlImage.Height - BORDER_RADIUS, BORDER_RADIUS, 0, 90)
-                    Dim arcBottomLeft As ArcResult = CalculateArc(oEndOfArrow, bmpControlImage.Height - BORDER_RADIUS, BORDER_RADIUS, 90, 45)
+                    Dim arcBottomLeft As ArcResult = CalculateArc(sngEndOfArrow, bmpControlImage.Height - BORDER_RADIUS, BORDER_RADIUS, 90, 45)
 
                     ' Segments are appended going round the outline, each AddLine joining the end
                     ' of one arc to the start of the next, so the order of these calls fixes the
@@ -180,17 +180,17 @@ Public Class ArrowButton
                     ' The text area starts after the arrow and leaves BORDER_RADIUS at top, right
                     ' and bottom. Example: 120 x 40 gives x 23.54, width 120 - 10 - 23.54 = 86.46,
                     ' height 20.
-                    rtTextRect = New RectangleF(oEndOfArrow, BORDER_RADIUS, bmpControlImage.Width - BORDER_RADIUS - oEndOfArrow, bmpControlImage.Height - BORDER_RADIUS - BORDER_RADIUS)
+                    rtTextRect = New RectangleF(sngEndOfArrow, BORDER_RADIUS, bmpControlImage.Width - BORDER_RADIUS - sngEndOfArrow, bmpControlImage.Height - BORDER_RADIUS - BORDER_RADIUS)
 
                 Case ArrowDirectionEnum.Right
                     ' Example: height 40 gives 20 + 3.54 = 23.54. The right corner arcs are
                     ' centred at Width minus this value, mirroring the Left case.
-                    Dim oStartOfEndOfArrow As Single = fVerticalCenter + angleMargin
+                    Dim sngEndOfArrow As Single = fVerticalCenter + sngAngleMargin
                     Dim arcArrow As ArcResult = CalculateArc(bmpControlImage.Width - BORDER_RADIUS_POINT, fVerticalCenter, BORDER_RADIUS_POINT, -45, 90)
-                    Dim arcBottomRight As ArcResult = CalculateArc(bmpControlImage.Width - oStartOfEndOfArrow, bmpControlImage.Height - BORDER_RADIUS, BORDER_RADIUS, 45, 45)
+                    Dim arcBottomRight As ArcResult = CalculateArc(bmpControlImage.Width - sngEndOfArrow, bmpControlImage.Height - BORDER_RADIUS, BORDER_RADIUS, 45, 45)
                     Dim arcBottomLeft As ArcResult = CalculateArc(BORDER_RADIUS, bmpControlImage.Height - BORDER_RADIUS, BORDER_RADIUS, 90, 90)
                     Dim arcTopLeft As ArcResult = CalculateArc(BORDER_RADIUS, BORDER_RADIUS, BORDER_RADIUS, 180, 90)
-                    Dim arcTopRight As ArcResult = CalculateArc(bmpControlImage.Width - oStartOfEndOfArrow, BORDER_RADIUS, BORDER_RADIUS, -90, 45)
+                    Dim arcTopRight As ArcResult = CalculateArc(bmpControlImage.Width - sngEndOfArrow, BORDER_RADIUS, BORDER_RADIUS, -90, 45)
 
                     arcArrow.Add(gpGraphicsPath)
                     gpGraphicsPath.AddLine(arcArrow.EndPoint, arcBottomRight.StartPoint)
@@ -204,7 +204,7 @@ Public Class ArrowButton
                     gpGraphicsPath.AddLine(arcTopRight.EndPoint, arcArrow.StartPoint)
 
                     ' Example: 120 x 40 gives x 10, width 120 - 10 - 23.54 = 86.46, height 20.
-                    rtTextRect = New RectangleF(BORDER_RADIUS, BORDER_RADIUS, bmpControlImage.Width - BORDER_RADIUS - oStartOfEndOfArrow, bmpControlImage.Height - BORDER_RADIUS - BORDER_RADIUS)
+                    rtTextRect = New RectangleF(BORDER_RADIUS, BORDER_RADIUS, bmpControlImage.Width - BORDER_RADIUS - sngEndOfArrow, bmpControlImage.Height - BORDER_RADIUS - BORDER_RADIUS)
 
                 ' None, and any value outside the enum, draws a plain rounded rectangle with all
                 ' four corners at BORDER_RADIUS.

@@ -10,23 +10,23 @@ Public Class Crypto
 
     Private Shared m_bInitVector As Byte() = {&H6B, &HFB, &H6C, &H9A, &H9B, &H72, &HC7, &H78, &H3A, &H40, &H9F, &H89, &H8C, &HAE, &H63, &H3D}
     ' Placeholder: supply the application's 256-bit encryption key
-    Private Shared m_bcrypt As Byte() = New Byte(31) {}
+    Private Shared m_bKey As Byte() = New Byte(31) {}
 
     Public Shared Function Encrypt(strPlainText As String) As String
         ' ASCII encoding turns any non-ASCII character into '?', and Decrypt then returns '?' in
         ' its place.
-        Dim plaintBytes As Byte() = System.Text.ASCIIEncoding.ASCII.GetBytes(strPlainText)
+        Dim plainTextBytes As Byte() = System.Text.ASCIIEncoding.ASCII.GetBytes(strPlainText)
         Dim encryptedBytes As Byte()
 
-        Using m As MemoryStream = New MemoryStream()
-            Using des As AesCryptoServiceProvider = GetCrypto()
+        Using ms As MemoryStream = New MemoryStream()
+            Using aesAlg As AesCryptoServiceProvider = GetCrypto()
                 ' Disposing the CryptoStream writes the final padded block, so ToArray must follow
                 ' End Using. With AES's 16-byte blocks, a 5-byte input gives 16 bytes, or 24
                 ' Base64 characters. An empty string still gives one full 16-byte block.
-                Using cos = New CryptoStream(m, des.CreateEncryptor(), CryptoStreamMode.Write)
-                    cos.Write(plaintBytes, 0, plaintBytes.Length)
+                Using cos = New CryptoStream(ms, aesAlg.CreateEncryptor(), CryptoStreamMode.Write)
+                    cos.Write(plainTextBytes, 0, plainTextBytes.Length)
                 End Using
-                encryptedBytes = m.ToArray()
+                encryptedBytes = ms.ToArray()
             End Using
         End Using
 
@@ -39,10 +39,10 @@ Public Class Crypto
         Dim plainTextBytes(127) As Byte
         Dim intBytesRead As Integer
 
-        Using des As AesCryptoServiceProvider = GetCrypto()
+        Using aesAlg As AesCryptoServiceProvider = GetCrypto()
             Using ms As MemoryStream = New MemoryStream(cypherTextBytes)
                 Using ds As MemoryStream = New MemoryStream()
-                    Using cstream As CryptoStream = New CryptoStream(ms, des.CreateDecryptor(), CryptoStreamMode.Read)
+                    Using cstream As CryptoStream = New CryptoStream(ms, aesAlg.CreateDecryptor(), CryptoStreamMode.Read)
                         Do
                             ' Reads 128 bytes at a time until Read returns 0. Ciphertext that is
                             ' not a whole number of 16-byte blocks throws.
@@ -78,7 +78,7 @@ Public Class Crypto
     Private Shared Function GetCrypto() As AesCryptoServiceProvider
         Dim cryptoAlg As AesCryptoServiceProvider
         cryptoAlg = New AesCryptoServiceProvider()
-        cryptoAlg.Key = m_bcrypt
+        cryptoAlg.Key = m_bKey
         cryptoAlg.IV = m_bInitVector
 
         Return cryptoAlg

@@ -23,7 +23,7 @@ Public Class LAWebService
     ''' <summary>
     ''' Logs staff in through merchant/sessions. The PIN is optional.
     ''' </summary>
-    Public Shared Function MerchantLogin(ByVal strDeviceOs As String, ByVal strDeviceToken As String, ByVal strDeviceUid As Guid, ByVal strEmail As String, ByVal strPassword As String, Optional ByVal strPinCode As String = Nothing) As MerchantSessionsResponse
+    Public Shared Function MerchantLogin(ByVal strDeviceOs As String, ByVal strDeviceToken As String, ByVal guidDeviceUid As Guid, ByVal strEmail As String, ByVal strPassword As String, Optional ByVal strPinCode As String = Nothing) As MerchantSessionsResponse
         ' Create request object.
         Dim msrRequest As New MerchantSessionsRequest()
 
@@ -40,7 +40,7 @@ Public Class LAWebService
         msrRequest.staff.device_token = strDeviceToken
         ' Guid.ToString() gives the hyphenated 36-character form, grouped 8-4-4-4-12 hex
         ' digits, without braces.
-        msrRequest.staff.device_uid = strDeviceUid.ToString().Replace("{", "").Replace("}", "")
+        msrRequest.staff.device_uid = guidDeviceUid.ToString().Replace("{", "").Replace("}", "")
         msrRequest.staff.email = strEmail
         msrRequest.staff.password = strPassword
 
@@ -87,7 +87,7 @@ Public Class LAWebService
         dicParams.Add("end_at", moorOrder.created_at.AddMinutes(1).ToString("yyyy-MM-ddTHH:mmK"))
         Dim intPage As Integer
         Dim wsrResult As LAComms.WebServiceResult
-        Dim moorResponse As MerchantGetOrdersResponse
+        Dim mgorResponse As MerchantGetOrdersResponse
         ' The whole paging pass repeats while the collected count differs from total_count.
         Do
             ' Get all the paged results.
@@ -102,18 +102,18 @@ Public Class LAWebService
                 ' Get the request.
                 wsrResult = Comms.SendGetRequest("merchant/orders", dicParams)
                 HandleErrors(wsrResult)
-                moorResponse = Json.JsonConvert.DeserializeObject(Of MerchantGetOrdersResponse)(wsrResult.Result, m_jssSettings)
-                For Each moorOrderResponse In moorResponse.orders
+                mgorResponse = Json.JsonConvert.DeserializeObject(Of MerchantGetOrdersResponse)(wsrResult.Result, m_jssSettings)
+                For Each mgoorOrder In mgorResponse.orders
                     ' Add this page of orders.
-                    alOrders.Add(moorOrderResponse)
+                    alOrders.Add(mgoorOrder)
                 Next
-            Loop While intPage < moorResponse.metadata.pagination.total_pages
-        Loop While alOrders.Count <> moorResponse.metadata.pagination.total_count
+            Loop While intPage < mgorResponse.metadata.pagination.total_pages
+        Loop While alOrders.Count <> mgorResponse.metadata.pagination.total_count
 
         ' Look for the order in the list.
-        For Each moorOrderResponse In alOrders
-            If moorOrderResponse.id = moorOrder.id Then
-                Return moorOrderResponse.state
+        For Each mgoorOrder In alOrders
+            If mgoorOrder.id = moorOrder.id Then
+                Return mgoorOrder.state
             End If
         Next
 
@@ -136,7 +136,7 @@ Public Class LAWebService
         Dim intCount As Integer
         Dim intPage As Integer
         Dim wsrResult As LAComms.WebServiceResult
-        Dim moorResponse As MerchantGetOrdersResponse
+        Dim mgorResponse As MerchantGetOrdersResponse
         Do
             ' Get all the paged results.
             intCount = 0
@@ -148,17 +148,17 @@ Public Class LAWebService
                 ' Get the request.
                 wsrResult = Comms.SendGetRequest("merchant/orders", dicParams)
                 HandleErrors(wsrResult)
-                moorResponse = Json.JsonConvert.DeserializeObject(Of MerchantGetOrdersResponse)(wsrResult.Result, m_jssSettings)
-                For Each moorOrderResponse In moorResponse.orders
+                mgorResponse = Json.JsonConvert.DeserializeObject(Of MerchantGetOrdersResponse)(wsrResult.Result, m_jssSettings)
+                For Each mgoorOrder In mgorResponse.orders
                     intCount += 1
                     ' Look for the order in the paged list.
-                    If moorOrderResponse.id = intOrderID Then
+                    If mgoorOrder.id = intOrderID Then
                         ' Found the order.
-                        Return moorOrderResponse
+                        Return mgoorOrder
                     End If
                 Next
-            Loop While intPage < moorResponse.metadata.pagination.total_pages
-        Loop While intCount <> moorResponse.metadata.pagination.total_count
+            Loop While intPage < mgorResponse.metadata.pagination.total_pages
+        Loop While intCount <> mgorResponse.metadata.pagination.total_count
 
         Return Nothing
     End Function
@@ -168,12 +168,12 @@ Public Class LAWebService
     ''' </summary>
     Public Shared Sub CancelOrder(ByVal intOrderID As Integer, ByVal strAuthToken As String)
         ' Create request object.
-        Dim moorRequest As New MerchantDeleteOrdersRequest()
-        moorRequest.authentication_token = strAuthToken
+        Dim mdorRequest As New MerchantDeleteOrdersRequest()
+        mdorRequest.authentication_token = strAuthToken
 
         ' Post the delete request to the web service.
         Dim wsrResult As LAComms.WebServiceResult
-        wsrResult = Comms.SendRequest("merchant/orders/" & intOrderID, "DELETE", Json.JsonConvert.SerializeObject(moorRequest, m_jssSettings))
+        wsrResult = Comms.SendRequest("merchant/orders/" & intOrderID, "DELETE", Json.JsonConvert.SerializeObject(mdorRequest, m_jssSettings))
         HandleErrors(wsrResult)
     End Sub
 

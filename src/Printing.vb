@@ -42,7 +42,6 @@ Public Class RawPrint
 
     '-------------------------------------------------------------------------
     ' Member variables
-    Dim m_spPort As SerialPort
     Dim m_ipHPrinter As IntPtr
 
     Public Sub New(ByVal strPrinterName As String)
@@ -112,19 +111,19 @@ Public Class RawPrint
     ' bBitmap    a bitmap structure
     Public Sub PrintImage(ByVal bBitmap As Bitmap)
 
-        Dim gi As OposBitmap = GetBitmapData(bBitmap)
+        Dim obData As OposBitmap = GetBitmapData(bBitmap)
 
         ' This is the GS v 0 header: 29 118 48 then mode 0, followed by the width in bytes and
         ' the height in dots, each as a little-endian 16-bit pair. For example, 49 bytes by
         ' 300 dots sends 49 0 44 1. The raster must follow immediately with exactly WidthBytes
         ' * Height bytes.
         WriteBytes(New Byte() {29, 118, &H30, &H0, _
-                               gi.WidthBytes And &HFF, _
-                               gi.WidthBytes >> 8, _
-                               gi.Height And &HFF, _
-                               gi.Height >> 8})
+                               obData.WidthBytes And &HFF, _
+                               obData.WidthBytes >> 8, _
+                               obData.Height And &HFF, _
+                               obData.Height >> 8})
 
-        WriteBytes(gi.Bitmap)
+        WriteBytes(obData.Bitmap)
     End Sub
     Public Sub CutPaper(intFeedDots As Integer)
         ' GS V 65 n feeds n units and then cuts. CByte throws OverflowException for values
@@ -135,15 +134,15 @@ Public Class RawPrint
     '-------------------------------------------------------------------------
     ' GetBitmapData method is used to convert the bitmap to a formatted array.
     Private Function GetBitmapData(ByVal bBitmap As Bitmap) As OposBitmap
-        Dim gi As New OposBitmap
-        gi.Width = bBitmap.Width
-        gi.Height = bBitmap.Height
+        Dim obData As New OposBitmap
+        obData.Width = bBitmap.Width
+        obData.Height = bBitmap.Height
         ' This rounds up to whole bytes per row. For example, width 385 gives (385 + 7) / 8 =
         ' 49 bytes, and the last byte uses only its top bit.
-        gi.WidthBytes = Int((bBitmap.Width + 7.0F) / 8.0F)
+        obData.WidthBytes = Int((bBitmap.Width + 7.0F) / 8.0F)
         ' ReDim zero-fills the buffer, so only dark pixels need a bit set and light ones are
         ' left at 0.
-        ReDim gi.Bitmap(gi.WidthBytes * gi.Height - 1)
+        ReDim obData.Bitmap(obData.WidthBytes * obData.Height - 1)
 
         ' Get the byte array from the image
         Dim bmData As System.Drawing.Imaging.BitmapData
@@ -161,45 +160,45 @@ Public Class RawPrint
 
         ' Loop through the array writing each print bit
         Dim x, y As Integer
-        Dim ipData As Integer = 0
+        Dim intDataIndex As Integer = 0
         ' Pixels are packed most significant bit first, eight per byte, left to right.
-        Dim lngBitMask As Integer = 128
-        Dim iloc As Integer
-        Dim lngAvg As Single
+        Dim intBitMask As Integer = 128
+        Dim intPixelIndex As Integer
+        Dim sngChannelSum As Single
 
         For y = 0 To bBitmap.Height - 1
-            iloc = y * bmData.Stride
+            intPixelIndex = y * bmData.Stride
             For x = 0 To bBitmap.Width - 1
                 ' CSng on the first operand makes the sum Single. Byte + Byte stays Byte in VB
                 ' and would overflow past 255, while three channels can reach 765.
-                lngAvg = CSng(arByteData(iloc)) + arByteData(iloc + 1) + arByteData(iloc + 2)
+                sngChannelSum = CSng(arByteData(intPixelIndex)) + arByteData(intPixelIndex + 1) + arByteData(intPixelIndex + 2)
                 ' The average of the three channels is compared with the threshold. For
                 ' example, (200 + 150 + 100) / 3 = 150 is below 192 and prints as a dark dot.
-                If (lngAvg / 3 < BITMAP_BINARY_THRESHOLD) Then
+                If (sngChannelSum / 3 < BITMAP_BINARY_THRESHOLD) Then
                     ' Evaluates to dark so turn the bit on
                     ' If they are > BITMAP_BINARY_THRESHOLD then don't print (no print = white) 
-                    gi.Bitmap(ipData) = gi.Bitmap(ipData) Or lngBitMask
+                    obData.Bitmap(intDataIndex) = obData.Bitmap(intDataIndex) Or intBitMask
                 End If
 
-                iloc = iloc + 3
+                intPixelIndex = intPixelIndex + 3
 
-                lngBitMask = lngBitMask >> 1
-                If (lngBitMask = 0) Then 'We have read the buffer completely. So get the next.
-                    lngBitMask = 128
-                    ipData = ipData + 1
+                intBitMask = intBitMask >> 1
+                If (intBitMask = 0) Then 'We have read the buffer completely. So get the next.
+                    intBitMask = 128
+                    intDataIndex = intDataIndex + 1
                 End If
             Next x
 
             ' We have reached the end of the row, move to the next byte.
-            If (lngBitMask < 128) Then
-                lngBitMask = 128
-                ipData = ipData + 1
+            If (intBitMask < 128) Then
+                intBitMask = 128
+                intDataIndex = intDataIndex + 1
             End If
         Next y
 
         bBitmap.UnlockBits(bmData)
 
-        Return gi
+        Return obData
     End Function
 
     Protected Overridable Sub Dispose(ByVal disposing As Boolean)
@@ -265,16 +264,16 @@ Public Class DirectPrint
     ' Param:
     ' bBitmap    a bitmap structure
     Public Sub PrintImage(ByVal bBitmap As Bitmap)
-        Dim gi As OposBitmap = GetBitmapData(bBitmap)
+        Dim obData As OposBitmap = GetBitmapData(bBitmap)
         ' This is the same GS v 0 header as the raw printer uses: width in bytes, height in
         ' dots, little-endian. The raster bytes must follow directly.
         Dim abyCmd As Byte() = New Byte() {29, 118, &H30, &H0, _
-                                           gi.WidthBytes And &HFF, _
-                                           gi.WidthBytes >> 8, _
-                                           gi.Height And &HFF, _
-                                           gi.Height >> 8}
+                                           obData.WidthBytes And &HFF, _
+                                           obData.WidthBytes >> 8, _
+                                           obData.Height And &HFF, _
+                                           obData.Height >> 8}
         m_spPort.Write(abyCmd, 0, abyCmd.Length)
-        m_spPort.Write(gi.Bitmap, 0, gi.Bitmap.Length)
+        m_spPort.Write(obData.Bitmap, 0, obData.Bitmap.Length)
     End Sub
     Public Sub CutPaper(intFeedDots As Integer)
         ' CByte throws OverflowException for a feed outside 0 to 255.
@@ -298,11 +297,11 @@ Public Class DirectPrint
     '-------------------------------------------------------------------------
     ' GetBitmapData method is used to convert the bitmap to a formatted array.
     Private Function GetBitmapData(ByVal bBitmap As Bitmap) As OposBitmap
-        Dim gi As New OposBitmap
-        gi.Width = bBitmap.Width
-        gi.Height = bBitmap.Height
-        gi.WidthBytes = Int((bBitmap.Width + 7.0F) / 8.0F)
-        ReDim gi.Bitmap(gi.WidthBytes * gi.Height - 1)
+        Dim obData As New OposBitmap
+        obData.Width = bBitmap.Width
+        obData.Height = bBitmap.Height
+        obData.WidthBytes = Int((bBitmap.Width + 7.0F) / 8.0F)
+        ReDim obData.Bitmap(obData.WidthBytes * obData.Height - 1)
 
         ' Get the byte array from the image
         Dim bmData As System.Drawing.Imaging.BitmapData
@@ -317,42 +316,42 @@ Public Class DirectPrint
 
         ' Loop through the array writing each print bit
         Dim x, y As Integer
-        Dim ipData As Integer = 0
-        Dim lngBitMask As Integer = 128
-        Dim iloc As Integer
-        Dim lngAvg As Single
+        Dim intDataIndex As Integer = 0
+        Dim intBitMask As Integer = 128
+        Dim intPixelIndex As Integer
+        Dim sngChannelSum As Single
 
         For y = 0 To bBitmap.Height - 1
-            iloc = y * bmData.Stride
+            intPixelIndex = y * bmData.Stride
             For x = 0 To bBitmap.Width - 1
                 ' Converting the first byte to Single keeps the three-channel sum from
                 ' overflowing Byte.
-                lngAvg = CSng(arByteData(iloc)) + arByteData(iloc + 1) + arByteData(iloc + 2)
-                If (lngAvg / 3 < BITMAP_BINARY_THRESHOLD) Then
+                sngChannelSum = CSng(arByteData(intPixelIndex)) + arByteData(intPixelIndex + 1) + arByteData(intPixelIndex + 2)
+                If (sngChannelSum / 3 < BITMAP_BINARY_THRESHOLD) Then
                     ' Evaluates to dark so turn the bit on
                     ' If they are > BITMAP_BINARY_THRESHOLD then don't print (no print = white) 
-                    gi.Bitmap(ipData) = gi.Bitmap(ipData) Or lngBitMask
+                    obData.Bitmap(intDataIndex) = obData.Bitmap(intDataIndex) Or intBitMask
                 End If
 
-                iloc = iloc + 3
+                intPixelIndex = intPixelIndex + 3
 
-                lngBitMask = lngBitMask >> 1
-                If (lngBitMask = 0) Then 'We have read the buffer completely. So get the next.
-                    lngBitMask = 128
-                    ipData = ipData + 1
+                intBitMask = intBitMask >> 1
+                If (intBitMask = 0) Then 'We have read the buffer completely. So get the next.
+                    intBitMask = 128
+                    intDataIndex = intDataIndex + 1
                 End If
             Next x
 
             ' We have reached the end of the row, move to the next byte.
-            If (lngBitMask < 128) Then
-                lngBitMask = 128
-                ipData = ipData + 1
+            If (intBitMask < 128) Then
+                intBitMask = 128
+                intDataIndex = intDataIndex + 1
             End If
         Next y
 
         bBitmap.UnlockBits(bmData)
 
-        Return gi
+        Return obData
 
     End Function
 

@@ -160,13 +160,13 @@ Public Class ReceiptFormat
         ' This is the inset from the outer edge to the content on each side. The defaults
         ' (margin 0, stroke 1, padding 2) give 3, so at width 384 the content is 378 wide. The
         ' value is a Single; adding it to the Integer Y position rounds any fraction.
-        Dim intBoxOffset As Single = bsStyle.Margin + bsStyle.Stroke + bsStyle.Padding
+        Dim sngBoxOffset As Single = bsStyle.Margin + bsStyle.Stroke + bsStyle.Padding
         Dim intTopPos As Integer = intYPos
-        intYPos += intBoxOffset
+        intYPos += sngBoxOffset
 
-        Dim rBoxRect As New System.Drawing.Rectangle(CInt(rRect.X + intBoxOffset), _
+        Dim rBoxRect As New System.Drawing.Rectangle(CInt(rRect.X + sngBoxOffset), _
                                                      rRect.Y, _
-                                                     CInt(rRect.Width - intBoxOffset * 2), _
+                                                     CInt(rRect.Width - sngBoxOffset * 2), _
                                                      rRect.Height)
 
         ' Only direct children are laid out here; a nested box lays out its own. Non-layout
@@ -175,7 +175,7 @@ Public Class ReceiptFormat
           intYPos = ProcessLayoutElement(xeBoxEntry, gCanvas, rBoxRect, strToken, decTender, decPoints, sngFontSizeBase, intYPos)
         Next
 
-        intYPos += intBoxOffset
+        intYPos += sngBoxOffset
 
         ' A pen is centred on its path, so the frame is inset by half the stroke to keep the
         ' full stroke inside the margin.
@@ -426,17 +426,17 @@ Public Class ReceiptFormat
 
     Dim szfContentSize As System.Drawing.SizeF
 
-    Using strFormat As New Drawing.StringFormat
-      strFormat.Alignment = saAlign
+    Using sfFormat As New Drawing.StringFormat
+      sfFormat.Alignment = saAlign
       ' Empty text is still measured, using "#", so a blank text element reserves one line of
       ' height without drawing anything.
       If strText Is Nothing OrElse strText.Length = 0 Then
-        szfContentSize = gCanvas.MeasureString("#", fFont, rRect.Width, strFormat)
+        szfContentSize = gCanvas.MeasureString("#", fFont, rRect.Width, sfFormat)
       Else
         ' Measuring with the rectangle width makes long text wrap. The height of the wrapped
         ' block is what advances Y.
-        szfContentSize = gCanvas.MeasureString(strText, fFont, rRect.Width, strFormat)
-        gCanvas.DrawString(strText, fFont, Drawing.Brushes.Black, New Drawing.RectangleF(rRect.Left, intYPos + rRect.Top, rRect.Width, szfContentSize.Height), strFormat)
+        szfContentSize = gCanvas.MeasureString(strText, fFont, rRect.Width, sfFormat)
+        gCanvas.DrawString(strText, fFont, Drawing.Brushes.Black, New Drawing.RectangleF(rRect.Left, intYPos + rRect.Top, rRect.Width, szfContentSize.Height), sfFormat)
       End If
     End Using
 

@@ -366,7 +366,7 @@ Public Class ReceiptPrinter
   ''' device is claimed only long enough to read RecLineWidth.
   ''' </summary>
   Private Shared Function GetPrinterWidthPixelsOpos(rpdoDevice As ReceiptPrinterDeviceOpos) As Integer
-    Dim ppRet As Integer
+    Dim intRet As Integer
 
     Dim ppPrinter As PosPrinter = InternalGetPrinterOpos(rpdoDevice)
 
@@ -376,7 +376,7 @@ Public Class ReceiptPrinter
         ppPrinter.Claim(1000)
         ppPrinter.DeviceEnabled = True
 
-        If ppPrinter.CapRecBitmap Then ppRet = ppPrinter.RecLineWidth
+        If ppPrinter.CapRecBitmap Then intRet = ppPrinter.RecLineWidth
 
         ppPrinter.Release()
       Finally
@@ -385,7 +385,7 @@ Public Class ReceiptPrinter
       End Try
     End If
 
-    Return ppRet
+    Return intRet
   End Function
 
   ''' <summary>
@@ -526,15 +526,15 @@ Public Class ReceiptPrinter
   ''' <summary>
   ''' The cut amount comes from the raw-print setting RawPrintCutDots.
   ''' </summary>
-  Public Shared Sub PrintBitmapRaw(rpdwDevice As ReceiptPrinterDeviceRaw, bBitmap As Bitmap)
-    Using rp As New RawPrint(rpdwDevice.Name)
+  Public Shared Sub PrintBitmapRaw(rpdrDevice As ReceiptPrinterDeviceRaw, bBitmap As Bitmap)
+    Using rp As New RawPrint(rpdrDevice.Name)
       rp.PrintImage(bBitmap)
       rp.CutPaper(Settings.RawPrintCutDots)
     End Using
   End Sub
 
-  Public Shared Sub PrintBitmapRaw(rpdwDevice As ReceiptPrinterDeviceRaw, bBitmap As Bitmap, intCutDots As Integer)
-    Using rp As New RawPrint(rpdwDevice.Name)
+  Public Shared Sub PrintBitmapRaw(rpdrDevice As ReceiptPrinterDeviceRaw, bBitmap As Bitmap, intCutDots As Integer)
+    Using rp As New RawPrint(rpdrDevice.Name)
       rp.PrintImage(bBitmap)
       rp.CutPaper(intCutDots)
     End Using
@@ -632,8 +632,8 @@ Public Class ReceiptPrinter
     pdDoc.Dispose()
   End Sub
 
-  Private Shared Sub PrintRaw(ByVal rpdwDevice As ReceiptPrinterDeviceRaw, ByVal strToken As String, ByVal tmeTenderMode As TenderModeEnum, ByVal decTender As Decimal, ByVal decPoints As Decimal)
-    Using rp As New RawPrint(rpdwDevice.Name)
+  Private Shared Sub PrintRaw(ByVal rpdrDevice As ReceiptPrinterDeviceRaw, ByVal strToken As String, ByVal tmeTenderMode As TenderModeEnum, ByVal decTender As Decimal, ByVal decPoints As Decimal)
+    Using rp As New RawPrint(rpdrDevice.Name)
       Using bBitmap As Bitmap = ReceiptFormat.RenderReceiptBitmap(Settings.RawPrintWidthDots, strToken, tmeTenderMode, decTender, decPoints, False)
         rp.PrintImage(bBitmap)
       End Using
@@ -655,8 +655,8 @@ Public Class ReceiptPrinter
   ''' <summary>
   ''' Same as the settings-based PrintRaw, but the width and cut amounts come from the arguments.
   ''' </summary>
-  Public Shared Sub PrintRaw(ByVal rpdwDevice As ReceiptPrinterDeviceRaw, ByVal strToken As String, ByVal tmeTenderMode As TenderModeEnum, ByVal decTender As Decimal, ByVal decPoints As Decimal, intWidthDots As Integer, intCutDots As Integer)
-    Using rp As New RawPrint(rpdwDevice.Name)
+  Public Shared Sub PrintRaw(ByVal rpdrDevice As ReceiptPrinterDeviceRaw, ByVal strToken As String, ByVal tmeTenderMode As TenderModeEnum, ByVal decTender As Decimal, ByVal decPoints As Decimal, intWidthDots As Integer, intCutDots As Integer)
+    Using rp As New RawPrint(rpdrDevice.Name)
       Using bBitmap As Bitmap = ReceiptFormat.RenderReceiptBitmap(intWidthDots, strToken, tmeTenderMode, decTender, decPoints, False)
         rp.PrintImage(bBitmap)
       End Using

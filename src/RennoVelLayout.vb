@@ -823,20 +823,20 @@ Public Class RennoVelLayout
 
 			' The symbol is encoded once first, only to learn its matrix size, which the pixel
 			' size below depends on.
-			Dim bmWriter As ZXing.Common.BitMatrix = qrWriter.Encode(strToken)
+			Dim bmMatrix As ZXing.Common.BitMatrix = qrWriter.Encode(strToken)
 			If intSize > 0 Then
 				' Width and height are cut down to the largest whole multiple of the matrix size
 				' that fits, so every matrix cell maps to the same number of pixels. For a 300 px
 				' area and a 29-wide matrix, Int(300 / 29) = 10 gives 290 px. These settings are
 				' changed after Encode yet still reach Write, because the writer holds this same
 				' options object.
-				qrOptions.Width = CInt(Int(intSize / bmWriter.Width) * bmWriter.Width)
-				qrOptions.Height = CInt(Int(intSize / bmWriter.Height) * bmWriter.Height)
+				qrOptions.Width = CInt(Int(intSize / bmMatrix.Width) * bmMatrix.Width)
+				qrOptions.Height = CInt(Int(intSize / bmMatrix.Height) * bmMatrix.Height)
 			Else
-				qrOptions.Width = bmWriter.Width
-				qrOptions.Height = bmWriter.Height
+				qrOptions.Width = bmMatrix.Width
+				qrOptions.Height = bmMatrix.Height
 			End If
-			Dim bmQrCode As Bitmap = qrWriter.Write(bmWriter)
+			Dim bmQrCode As Bitmap = qrWriter.Write(bmMatrix)
 			Return bmQrCode
 		End Function
 	End Class
@@ -914,20 +914,20 @@ Public Class RennoVelLayout
 			Dim lstCellX As List(Of Single) = New List(Of Single)
 			Dim lpNewParams As LayoutParams = BeginElement(lpParams)
 			Dim lstCellWidth As List(Of Single) = GetCellWidths(lpNewParams)
-			Dim sngX As Integer = CInt(lpNewParams.AreaStartX)
+			Dim intX As Integer = CInt(lpNewParams.AreaStartX)
 			Dim sngY As Single = lpNewParams.AreaStartY
 			For intCount As Integer = 0 To m_lstCells.Count - 1
 				Dim lcEntry As LayoutGridCell = m_lstCells(intCount)
 				Dim sngWidth As Single = lstCellWidth(intCount)
-				lstCellX.Add(sngX)
+				lstCellX.Add(intX)
 				' Every cell starts at the row top with its own params, so cells do not push each
 				' other down.
-				Dim lpNewCellParams As LayoutParams = New LayoutParams(sngX, lpNewParams.AreaStartY, sngWidth, sngX, lpNewParams.AreaStartY,
+				Dim lpNewCellParams As LayoutParams = New LayoutParams(intX, lpNewParams.AreaStartY, sngWidth, intX, lpNewParams.AreaStartY,
 					sngWidth, lpNewParams)
 				lcEntry.Draw(gGraphics, lpNewCellParams, dicSource)
 				' Cell X is kept in whole pixels by rounding the running sum. Widths of 133.33
 				' give X positions 0, 133 and 266.
-				sngX = CInt(sngX + sngWidth)
+				intX = CInt(intX + sngWidth)
 				' The row is as tall as its tallest cell.
 				If lpNewCellParams.AreaStartY > sngY Then sngY = lpNewCellParams.AreaStartY
 			Next
@@ -1148,7 +1148,7 @@ Public Class RennoVelLayout
 		' The font base scales with the width and is 16 at a width of 512. A 384 px render gives
 		' 384 / 512 * 16 = 12.
 		Dim sngFontSizeBase As Single = sngWidth / 512 * 16
-		Dim sngHeight As Integer
+		Dim intHeight As Integer
 		' First pass: the layout is drawn onto a one-pixel-high bitmap only to find how far
 		' AreaStartY advances. Text heights come from MeasureString and need a Graphics, and the
 		' output bitmap can only be allocated once that height is known.
@@ -1162,11 +1162,11 @@ Public Class RennoVelLayout
 				Next
 				' An empty layout leaves the height at zero, which Bitmap rejects, so the image is at
 				' least one pixel high.
-				sngHeight = Math.Max(1, CInt(Math.Ceiling(lpParams.AreaStartY)))
+				intHeight = Math.Max(1, CInt(Math.Ceiling(lpParams.AreaStartY)))
 			End Using
 		End Using
 
-		Dim bmResult As Bitmap = New Bitmap(CInt(Math.Ceiling(sngWidth)), sngHeight, PixelFormat.Format24bppRgb)
+		Dim bmResult As Bitmap = New Bitmap(CInt(Math.Ceiling(sngWidth)), intHeight, PixelFormat.Format24bppRgb)
 		Using gGraphics As Graphics = Graphics.FromImage(bmResult)
 			gGraphics.Clear(Color.White)
 

@@ -38,13 +38,13 @@ Public Class TemplateFiles
     ''' any check, so a name can appear twice if a file with that name also exists.
     ''' </summary>
     Public Shared Function GetFileNames() As List(Of String)
-        Dim iasResult As New List(Of String)
+        Dim lstResult As New List(Of String)
         Dim strFilename As String, strResource As String, iPos As Integer
         If Directory.Exists(TemplateGlobalPath) Then
             For Each strFilename In Directory.GetFiles(TemplateGlobalPath)
                 strFilename = Path.GetFileName(strFilename)
-                If Not iasResult.Contains(strFilename) Then
-                    iasResult.Add(strFilename)
+                If Not lstResult.Contains(strFilename) Then
+                    lstResult.Add(strFilename)
                 End If
             Next
         End If
@@ -52,8 +52,8 @@ Public Class TemplateFiles
         If Directory.Exists(TemplateLocalPath) Then
             For Each strFilename In Directory.GetFiles(TemplateLocalPath)
                 strFilename = Path.GetFileName(strFilename)
-                If Not iasResult.Contains(strFilename) Then
-                    iasResult.Add(strFilename)
+                If Not lstResult.Contains(strFilename) Then
+                    lstResult.Add(strFilename)
                 End If
             Next
         End If
@@ -71,12 +71,12 @@ Public Class TemplateFiles
                 End If
                 ' Compiled .resources blobs are not templates and are left out.
                 If Not strResource.EndsWith(".resources") Then
-                    iasResult.Add(strResource)
+                    lstResult.Add(strResource)
                 End If
             End If
         Next
 
-        Return iasResult
+        Return lstResult
     End Function
 
     ''' <summary>

@@ -6,10 +6,10 @@ Public Class frmAccountSelect
     ''' </summary>
     Public ReadOnly Property Account As AccountSettings
         Get
-            Return m_acAccount
+            Return m_asAccount
         End Get
     End Property
-    Private m_acAccount As AccountSettings
+    Private m_asAccount As AccountSettings
 
     Private Sub frmAccountSelect_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
@@ -40,7 +40,7 @@ Public Class frmAccountSelect
 
         Dim acControl As AccountControl = DirectCast(sender, AccountControl)
 
-        m_acAccount = acControl.Account
+        m_asAccount = acControl.Account
 
         ' Setting DialogResult on a modal form closes it, so one click both picks the account and
         ' ends the dialog.

@@ -137,9 +137,9 @@ Public Class frmDebug
         End Using
     End Sub
     Private Sub butViewSpendVoucherV2_Click(sender As Object, e As EventArgs) Handles butViewSpendVoucherV2.Click
-        Dim lyaEarn As New RennoVelLayout("VoucherSpendV2.xml")
+        Dim lyaSpend As New RennoVelLayout("VoucherSpendV2.xml")
         Using f As New frmDebugImage
-            f.VoucherBitmap = lyaEarn.Render(GetPrintWidth, RennoVelLayout.GetDataFromTransaction(Transaction.SampleTransaction, m_asAccount.StoreName))
+            f.VoucherBitmap = lyaSpend.Render(GetPrintWidth, RennoVelLayout.GetDataFromTransaction(Transaction.SampleTransaction, m_asAccount.StoreName))
             f.ShowDialog(Me)
         End Using
     End Sub

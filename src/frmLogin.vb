@@ -253,14 +253,14 @@ Public Class frmLogin
             Dim loginresult As Response = DirectCast(e.Result, Response)
 
             If loginresult.PinRequired Then
-                Using f2 = New frmPin()
-                    f2.TenderMode = TenderModeEnum.None
-                    If f2.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
+                Using fPin = New frmPin()
+                    fPin.TenderMode = TenderModeEnum.None
+                    If fPin.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
                         ' RunWorkerCompleted is raised after the worker stops being busy, so the
                         ' worker can be restarted from here. The PIN makes DoWork take the second
                         ' branch. The inputs stay disabled, so txtPassword still holds the
                         ' password that was first sent.
-                        m_bwLogin.RunWorkerAsync(New LoginData() With {.Email = txtUsername.Text, .Password = txtPassword.Text, .DeviceToken = modMain.Settings.DeviceToken, .DeviceUid = modMain.Settings.DeviceUid, .Pin = f2.Pin})
+                        m_bwLogin.RunWorkerAsync(New LoginData() With {.Email = txtUsername.Text, .Password = txtPassword.Text, .DeviceToken = modMain.Settings.DeviceToken, .DeviceUid = modMain.Settings.DeviceUid, .Pin = fPin.Pin})
                     Else
                         SetLoginError("User cancelled login.")
                         txtUsername.ReadOnly = False

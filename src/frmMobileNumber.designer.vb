@@ -23,7 +23,7 @@ Partial Class frmMobileNumber
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmMobileNumber))
-        Me.txtPin = New System.Windows.Forms.TextBox()
+        Me.txtMobileNumber = New System.Windows.Forms.TextBox()
         Me.lblStatus = New System.Windows.Forms.Label()
         Me.pnlMobileEntry = New System.Windows.Forms.Panel()
         Me.abCancel = New RennoVel.ArrowButton()
@@ -31,15 +31,15 @@ Partial Class frmMobileNumber
         Me.pnlMobileEntry.SuspendLayout()
         Me.SuspendLayout()
         '
-        'txtPin
+        'txtMobileNumber
         '
-        Me.txtPin.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
+        Me.txtMobileNumber.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.txtPin.Font = New System.Drawing.Font("Microsoft Sans Serif", 20.25!)
-        Me.txtPin.Location = New System.Drawing.Point(3, 33)
-        Me.txtPin.Name = "txtPin"
-        Me.txtPin.Size = New System.Drawing.Size(380, 38)
-        Me.txtPin.TabIndex = 1
+        Me.txtMobileNumber.Font = New System.Drawing.Font("Microsoft Sans Serif", 20.25!)
+        Me.txtMobileNumber.Location = New System.Drawing.Point(3, 33)
+        Me.txtMobileNumber.Name = "txtMobileNumber"
+        Me.txtMobileNumber.Size = New System.Drawing.Size(380, 38)
+        Me.txtMobileNumber.TabIndex = 1
         '
         'lblStatus
         '
@@ -56,7 +56,7 @@ Partial Class frmMobileNumber
         '
         Me.pnlMobileEntry.Controls.Add(Me.abCancel)
         Me.pnlMobileEntry.Controls.Add(Me.lblStatus)
-        Me.pnlMobileEntry.Controls.Add(Me.txtPin)
+        Me.pnlMobileEntry.Controls.Add(Me.txtMobileNumber)
         Me.pnlMobileEntry.Controls.Add(Me.kpKeypad)
         Me.pnlMobileEntry.Location = New System.Drawing.Point(12, 12)
         Me.pnlMobileEntry.Name = "pnlMobileEntry"
@@ -86,7 +86,7 @@ Partial Class frmMobileNumber
         Me.kpKeypad.Name = "kpKeypad"
         Me.kpKeypad.Size = New System.Drawing.Size(380, 381)
         Me.kpKeypad.TabIndex = 2
-        Me.kpKeypad.TargetTextBox = Me.txtPin
+        Me.kpKeypad.TargetTextBox = Me.txtMobileNumber
         '
         'frmMobileNumber
         '
@@ -109,7 +109,7 @@ Partial Class frmMobileNumber
 
     End Sub
     Private WithEvents kpKeypad As Keypad
-    Private WithEvents txtPin As TextBox
+    Private WithEvents txtMobileNumber As TextBox
     Private WithEvents lblStatus As Label
     Friend WithEvents pnlMobileEntry As Panel
     Friend WithEvents abCancel As ArrowButton

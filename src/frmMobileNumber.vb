@@ -28,7 +28,7 @@ Public Class frmMobileNumber
 
     Private Sub kpKeypad_EnterPressed(sender As Object, e As EventArgs) Handles kpKeypad.EnterPressed
         ' MobileNumber is captured only here, so it stays Nothing after Cancel.
-        m_strMobileNumber = Me.txtPin.Text
+        m_strMobileNumber = Me.txtMobileNumber.Text
         ' Callers should check DialogResult OK before reading MobileNumber.
         Me.DialogResult = Windows.Forms.DialogResult.OK
         Me.Close()

@@ -168,9 +168,9 @@ Public Class frmPin
     ''' The three panels sit on top of each other, so each stage must show exactly one. Hiding the
     ''' entry panel during verification keeps Enter from starting the worker twice.
     ''' </summary>
-    Private Sub SetStatus(ByVal intStage As PinStage)
+    Private Sub SetStatus(ByVal psStage As PinStage)
         ' Visible panel
-        Select Case intStage
+        Select Case psStage
             Case PinStage.PinEntry
                 Me.pnlPinEntry.Visible = True
                 Me.pnlProcessing.Visible = False

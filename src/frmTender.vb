@@ -973,10 +973,10 @@ Public Class frmTender
                         'Use internal receipt layout
                         Dim lalLayout As New RennoVelLayout("VoucherEarnV2.xml")
                         ' Using disposes the rendered bitmap once it has been sent to the printer.
-                        Using m_bDraw As Bitmap = lalLayout.Render(ReceiptPrinter.GetPrinterWidthPixels(rpdPrinter),
+                        Using bmpVoucher As Bitmap = lalLayout.Render(ReceiptPrinter.GetPrinterWidthPixels(rpdPrinter),
                                                                        RennoVelLayout.GetDataFromTransaction(tTransaction, m_asAccount.StoreName))
 
-                            ReceiptPrinter.PrintBitmap(rpdPrinter, m_bDraw)
+                            ReceiptPrinter.PrintBitmap(rpdPrinter, bmpVoucher)
                         End Using
                     End If
                 Catch ex As Exception
@@ -1000,10 +1000,10 @@ Public Class frmTender
 
                         'Use internal receipt layout
                         Dim lalLayout As New RennoVelLayout("VoucherSpendV2.xml")
-                        Using m_bDraw As Bitmap = lalLayout.Render(ReceiptPrinter.GetPrinterWidthPixels(rpdPrinter),
+                        Using bmpVoucher As Bitmap = lalLayout.Render(ReceiptPrinter.GetPrinterWidthPixels(rpdPrinter),
                                                                        RennoVelLayout.GetDataFromTransaction(tTransaction, m_asAccount.StoreName))
 
-                            ReceiptPrinter.PrintBitmap(rpdPrinter, m_bDraw)
+                            ReceiptPrinter.PrintBitmap(rpdPrinter, bmpVoucher)
                         End Using
                     End If
                 Catch ex As Exception

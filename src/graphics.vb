@@ -79,34 +79,34 @@ Public Function ThresholdBitmap(bInput As Bitmap) As Bitmap
     ReDim bInputBuffer(bInputData.Stride - 1)
     ReDim bOutputBuffer(bOutputData.Stride - 1)
 
-    Dim bInOffset, Width, Height, Channel As Integer
-    Dim Avg As Single
+    Dim intOffset, intX, intY As Integer
+    Dim sngAvg As Single
 
-    For Height = 0 To bInputData.Height - 1
+    For intY = 0 To bInputData.Height - 1
 
-        Runtime.InteropServices.Marshal.Copy(bInputData.Scan0 + Height * bInputData.Stride, bInputBuffer, 0, bInputData.Stride)
+        Runtime.InteropServices.Marshal.Copy(bInputData.Scan0 + intY * bInputData.Stride, bInputBuffer, 0, bInputData.Stride)
 
-        bInOffset = 0
+        intOffset = 0
 
-        For Width = 0 To bInputData.Width - 1
+        For intX = 0 To bInputData.Width - 1
 
-            Avg = (CSng(bInputBuffer(bInOffset)) + bInputBuffer(bInOffset + 1) + bInputBuffer(bInOffset + 2)) / 3
+            sngAvg = (CSng(bInputBuffer(intOffset)) + bInputBuffer(intOffset + 1) + bInputBuffer(intOffset + 2)) / 3
 
             ' A pixel turns white only when its channel average reaches the threshold, so 200, 200
             ' and 170 average 190 and turn black.
-            Avg = If(Avg >= BITMAP_BINARY_THRESHOLD, 255, 0)
+            sngAvg = If(sngAvg >= BITMAP_BINARY_THRESHOLD, 255, 0)
 
-            bOutputBuffer(bInOffset) = Avg
-            bOutputBuffer(bInOffset + 1) = Avg
-            bOutputBuffer(bInOffset + 2) = Avg
+            bOutputBuffer(intOffset) = sngAvg
+            bOutputBuffer(intOffset + 1) = sngAvg
+            bOutputBuffer(intOffset + 2) = sngAvg
 
-            bInOffset += 3
+            intOffset += 3
 
-        Next Width
+        Next intX
 
-        Runtime.InteropServices.Marshal.Copy(bOutputBuffer, 0, bOutputData.Scan0 + (Height * bOutputData.Stride), bOutputData.Stride)
+        Runtime.InteropServices.Marshal.Copy(bOutputBuffer, 0, bOutputData.Scan0 + (intY * bOutputData.Stride), bOutputData.Stride)
 
-    Next Height
+    Next intY
 
     bOutput.UnlockBits(bOutputData)
     bInput.UnlockBits(bInputData)

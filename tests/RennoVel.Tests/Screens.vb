@@ -36,7 +36,7 @@ Public Module Screens
     ''' Types into the keypad's box (frmPin's PIN, frmMobileNumber's number) and presses its Enter key.
     ''' </summary>
     Public Sub EnterPin(fPin As Form, strPin As String)
-        Ui.Find(Of TextBox)(fPin, "txtPin").Text = strPin
+        Ui.Find(Of TextBox)(fPin, If(TypeOf fPin Is frmMobileNumber, "txtMobileNumber", "txtPin")).Text = strPin
         Ui.ClickOn(Ui.Find(Of Control)(fPin, "mbPickAmountEnter"))
     End Sub
 
