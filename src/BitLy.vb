@@ -10,7 +10,7 @@ Public Class BitLy
         Dim wcShrink As WebComms = New WebComms(New Uri("https://api-ssl.bitly.com/v3/shorten"))
         wcShrink.Accept = "text/plain"
         wcShrink.AddQuery("login", "YOUR_BITLY_LOGIN")
-        wcShrink.AddQuery("apiKey", "YOUR_BITLY_API_KEY")
+        wcShrink.AddQuery("apiKey", BITLY_API_KEY)
         wcShrink.AddQuery("longUrl", strUrl)
         wcShrink.AddQuery("format", "txt")
 

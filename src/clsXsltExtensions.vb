@@ -30,7 +30,7 @@ Public Class clsXsltExtensions
         ' A new GUID for each call keeps Content-IDs unique, so the returned cid: reference
         ' matches only this image.
         Dim strContentId As String = Guid.NewGuid().ToString()
-        Dim attData As Attachment = New Attachment(CreateQrBitmapStream(200, 200, strCode), New ContentType("image/png"))
+        Dim attData As Attachment = New Attachment(CreateQrBitmapStream(EMAIL_QR_CODE_WIDTH, EMAIL_QR_CODE_HEIGHT, strCode), New ContentType("image/png"))
 
         attData.ContentId = strContentId
         attData.ContentDisposition.Inline = True
@@ -38,15 +38,15 @@ Public Class clsXsltExtensions
 
         m_mmMessage.Attachments.Add(attData)
 
-        ' These sizes match the 200x200 bitmap created above, so change them together.
-        Return String.Format("<img style=""width: {0}px; height: {1}px;"" alt=""Voucher QR Code"" title=""Your voucher code"" src=""cid:{2}"" />", 200, 200, strContentId)
+        ' The style sizes are those of the bitmap created above.
+        Return String.Format("<img style=""width: {0}px; height: {1}px;"" alt=""Voucher QR Code"" title=""Your voucher code"" src=""cid:{2}"" />", EMAIL_QR_CODE_WIDTH, EMAIL_QR_CODE_HEIGHT, strContentId)
     End Function
 
     Public Function AttachQrCode(strCode As String) As String
         Dim attData As Attachment
 
         ' Has no ContentId or inline disposition, so it appears as an ordinary attachment.
-        attData = New Attachment(CreateQrBitmapStream(200, 200, strCode), New ContentType("image/png"))
+        attData = New Attachment(CreateQrBitmapStream(EMAIL_QR_CODE_WIDTH, EMAIL_QR_CODE_HEIGHT, strCode), New ContentType("image/png"))
 
         m_mmMessage.Attachments.Add(attData)
 

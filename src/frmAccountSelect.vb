@@ -231,9 +231,8 @@ Public Class frmAccountSelect
 
         Private Sub DrawText(gCanvas As Drawing.Graphics, strText As String, cColor As Drawing.Color, fFont As Drawing.Font)
 
-            ' The text box is inset by BORDER_RADIUS on each side, and the 20 subtracted is twice
-            ' that radius and must change with it.
-            Dim rcBounds As New RectangleF(BORDER_RADIUS, BORDER_RADIUS, ClientSize.Width - 20, ClientSize.Height - 20)
+            ' The text box is inset by BORDER_RADIUS on each side.
+            Dim rcBounds As New RectangleF(BORDER_RADIUS, BORDER_RADIUS, ClientSize.Width - BORDER_RADIUS * 2, ClientSize.Height - BORDER_RADIUS * 2)
 
             Using sbColor As New Drawing.SolidBrush(cColor)
 

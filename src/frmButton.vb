@@ -22,7 +22,7 @@ Public Class frmButton
 		' SWP_NOSIZE Or SWP_NOMOVE
 		Win32.SetWindowPos(Me.Handle(), Win32.HWND_TOPMOST, 0, 0, 0, 0, 3UI)
 
-		m_auUpdate = New AutoUpdate("http://updates.example/cosu/AdvanceInstaller/RennoVel Pos/update.txt", "RennoVel Updater.exe")
+		m_auUpdate = New AutoUpdate("http://updates.example/cosu/AdvanceInstaller/RennoVel Pos/update.txt", UPDATE_EXE_FILE)
 		m_auUpdate.StartUpdateCheck()
 	End Sub
 

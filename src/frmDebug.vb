@@ -186,7 +186,7 @@ Public Class frmDebug
     Private Sub SendEarnSms(strMobileNumber As String, moorOrder As MerchantOrdersOrderResponse)
         ' The guest link is built from the order token and shortened before templating, so the
         ' text carries the shortened form.
-        Dim strLink As String = String.Format("http://app.rewards.example/guest/{0}", moorOrder.token)
+        Dim strLink As String = String.Format(SMS_LANDING_PAGE, moorOrder.token)
         strLink = BitLy.Shrink(strLink)
         Dim strSMS As String = SmsFormat.GetSms("SmsEarnPoints.xslt",
         New XDocument(New XElement("Voucher",
@@ -202,7 +202,7 @@ Public Class frmDebug
     End Sub
 
     Private Sub SendSpendSms(strMobileNumber As String, moorOrder As MerchantOrdersOrderResponse)
-        Dim strLink As String = String.Format("http://app.rewards.example/guest/{0}", moorOrder.token)
+        Dim strLink As String = String.Format(SMS_LANDING_PAGE, moorOrder.token)
         strLink = BitLy.Shrink(strLink)
 
         Dim strSMS As String = SmsFormat.GetSms("SmsSpendPoints.xslt",

@@ -22,12 +22,12 @@ Public Class frmEmail
     End Property
 
     Private Sub frmEmail_Load(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
-        ' Earning points keeps the designer colour, RGB 251,224,134 (&HFFFBE086). Other tender
-        ' modes get the second colour. The FF alpha keeps both opaque.
+        ' Earning points keeps the designer colour, COLOR_EARN_POINTS. Other tender modes get
+        ' COLOR_SPEND_POINTS.
         If (TenderMode = modDeclarations.TenderModeEnum.EarnPoints) Then
-            BackColor = Color.FromArgb(&HFFFBE086)
+            BackColor = Color.FromArgb(COLOR_EARN_POINTS)
         Else
-            BackColor = Color.FromArgb(&HFF4FC0BE)
+            BackColor = Color.FromArgb(COLOR_SPEND_POINTS)
         End If
     End Sub
 

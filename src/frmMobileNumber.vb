@@ -16,11 +16,11 @@ Public Class frmMobileNumber
         ' non-EarnPoints mode gets the second colour.
         If Me.TenderMode = modDeclarations.TenderModeEnum.EarnPoints Then
 
-            Me.BackColor = Color.FromArgb(CType(CType(251, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(134, Byte), Integer))
+            Me.BackColor = Color.FromArgb(COLOR_EARN_POINTS)
 
         Else
 
-            Me.BackColor = Color.FromArgb(CType(CType(79, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(190, Byte), Integer))
+            Me.BackColor = Color.FromArgb(COLOR_SPEND_POINTS)
 
         End If
 

@@ -26,9 +26,9 @@ Public Class frmPin
 
     Private Sub frmPin_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         If m_tmeTenderMode = TenderModeEnum.EarnPoints Then
-            Me.BackColor = Color.FromArgb(-270202) 'Yellow
+            Me.BackColor = Color.FromArgb(COLOR_EARN_POINTS)
         ElseIf m_tmeTenderMode = TenderModeEnum.SpendPoints Then
-            Me.BackColor = Color.FromArgb(-11550530)
+            Me.BackColor = Color.FromArgb(COLOR_SPEND_POINTS)
         Else
             Me.kpKeypad.ButtonActiveColor = Color.FromKnownColor(KnownColor.ControlDark)
             Me.kpKeypad.ButtonBackColor = Color.FromKnownColor(KnownColor.ControlLight)

@@ -48,10 +48,10 @@ Public Class frmTender
 
         ' The earn colour matches the designer default. abQuery1 is recoloured only in earn mode.
         If (TenderMode = TenderModeEnum.EarnPoints) Then
-            BackColor = Color.FromArgb(251, 224, 134)
-            abQuery1.BackColor = Color.FromArgb(251, 224, 134)
+            BackColor = Color.FromArgb(COLOR_EARN_POINTS)
+            abQuery1.BackColor = Color.FromArgb(COLOR_EARN_POINTS)
         Else
-            BackColor = Color.FromArgb(79, 192, 190)
+            BackColor = Color.FromArgb(COLOR_SPEND_POINTS)
         End If
 
         ' The designer lays the panels out side by side at x = 12, 404, 796, 1188 and 1580. Here
