@@ -11,7 +11,7 @@ Public Class LoadingAnimation
 
     Private m_bBackBuffer As Bitmap
     Private m_intAnimationStep As Integer
-    Private m_intNumBars As Integer = 12I
+    Private m_intNumBars As Integer = 12
     <DefaultValue(12)>
     Public Property NumBars() As Integer
         Get
@@ -82,8 +82,7 @@ Public Class LoadingAnimation
             m_bBackBuffer = New Drawing.Bitmap(ClientSize.Width, ClientSize.Height, Imaging.PixelFormat.Format24bppRgb)
             UpdateBackBuffer()
             Me.Invalidate()
-        ElseIf Me.ClientSize.Width = m_bBackBuffer.Width = False _
-   Or Me.ClientSize.Height = m_bBackBuffer.Height = False Then
+        ElseIf Me.ClientSize.Width <> m_bBackBuffer.Width OrElse Me.ClientSize.Height <> m_bBackBuffer.Height Then
             m_bBackBuffer.Dispose()
             m_bBackBuffer = New Drawing.Bitmap(ClientSize.Width, ClientSize.Height, Imaging.PixelFormat.Format24bppRgb)
             UpdateBackBuffer()
@@ -109,7 +108,7 @@ Public Class LoadingAnimation
 
     Protected Overrides Sub OnPaint(ByVal e As System.Windows.Forms.PaintEventArgs)
         If m_bBackBuffer IsNot Nothing Then
-            e.Graphics.DrawImageUnscaled(m_bBackBuffer, 0I, 0I)
+            e.Graphics.DrawImageUnscaled(m_bBackBuffer, 0, 0)
         Else
             e.Graphics.Clear(BackColor)
         End If
@@ -118,7 +117,7 @@ Public Class LoadingAnimation
     Private Sub UpdateBackBuffer()
         Dim m As Matrix
         ' Resets the step after NumBars has been lowered below it.
-        If m_intAnimationStep > m_intNumBars Then m_intAnimationStep = 0I
+        If m_intAnimationStep > m_intNumBars Then m_intAnimationStep = 0
         Dim intStep As Integer
 
         Dim pBarShape As New GraphicsPath
@@ -142,7 +141,7 @@ Public Class LoadingAnimation
                     g.SmoothingMode = SmoothingMode.HighSpeed
                 End If
 
-                For intStep = 0I To m_intNumBars - 1I
+                For intStep = 0 To m_intNumBars - 1
                     ' Alpha rises with the bar index to make a fading tail. With 12 bars, bar 0
                     ' gets alpha 0 (invisible) and bar 11 gets 233.
                     Using s As New SolidBrush(Color.FromArgb(CInt(Int(CSng(intStep) / CSng(m_intNumBars) * 255.0!)), ForeColor))

@@ -45,8 +45,7 @@ Public Class QrCodeDisplay
         If m_bBackBuffer Is Nothing Then
             m_bBackBuffer = CreateBitmap()
             Me.Invalidate()
-        ElseIf Me.ClientSize.Width = m_bBackBuffer.Width = False _
-        Or Me.ClientSize.Height = m_bBackBuffer.Height = False Then
+        ElseIf Me.ClientSize.Width <> m_bBackBuffer.Width OrElse Me.ClientSize.Height <> m_bBackBuffer.Height Then
             ' The previous bitmap is disposed before it is replaced.
             m_bBackBuffer.Dispose()
             m_bBackBuffer = CreateBitmap()
@@ -66,7 +65,7 @@ Public Class QrCodeDisplay
 
     Protected Overrides Sub OnPaint(ByVal e As System.Windows.Forms.PaintEventArgs)
         If m_bBackBuffer IsNot Nothing Then
-            e.Graphics.DrawImageUnscaled(m_bBackBuffer, 0I, 0I)
+            e.Graphics.DrawImageUnscaled(m_bBackBuffer, 0, 0)
         Else
             ' White matches the empty bitmap from CreateBitmap.
             e.Graphics.Clear(Color.White)

@@ -307,11 +307,11 @@ Public Class ReceiptFormat
       For Each xaAttribute In xeEntry.Attributes
         Select Case xaAttribute.Name.LocalName.ToLower
           Case "width"
-            _Width = Single.Parse(DirectCast(xaAttribute, Xml.Linq.XAttribute).Value, Globalization.CultureInfo.InvariantCulture)
+            _Width = Single.Parse(xaAttribute.Value, Globalization.CultureInfo.InvariantCulture)
           Case "src"
-            _Source = DirectCast(xaAttribute, Xml.Linq.XAttribute).Value
+            _Source = xaAttribute.Value
           Case "align"
-            Select Case DirectCast(xaAttribute, Xml.Linq.XAttribute).Value.ToLower
+            Select Case xaAttribute.Value.ToLower
               Case "left"
                 _Align = Drawing.StringAlignment.Near
               Case "center"
@@ -339,9 +339,9 @@ Public Class ReceiptFormat
       For Each xaAttribute In xeEntry.Attributes
         Select Case xaAttribute.Name.LocalName.ToLower
           Case "width"
-            _Width = Single.Parse(DirectCast(xaAttribute, Xml.Linq.XAttribute).Value, Globalization.CultureInfo.InvariantCulture)
+            _Width = Single.Parse(xaAttribute.Value, Globalization.CultureInfo.InvariantCulture)
           Case "align"
-            Select Case DirectCast(xaAttribute, Xml.Linq.XAttribute).Value.ToLower
+            Select Case xaAttribute.Value.ToLower
               Case "left"
                 _Align = Drawing.StringAlignment.Near
               Case "center"
@@ -366,9 +366,9 @@ Public Class ReceiptFormat
       For Each xaAttribute In xeEntry.Attributes
         Select Case xaAttribute.Name.LocalName.ToLower
           Case "source"
-            _Source = DirectCast(xaAttribute, Xml.Linq.XAttribute).Value
+            _Source = xaAttribute.Value
           Case "format"
-            _Format = DirectCast(xaAttribute, Xml.Linq.XAttribute).Value
+            _Format = xaAttribute.Value
         End Select
       Next
 
@@ -486,9 +486,7 @@ Public Class ReceiptFormat
       qrcOptions.Width = bmOutput.Width
       qrcOptions.Height = bmOutput.Height
     End If
-    Dim bmpCode As Bitmap = bwQrCode.Write(bmOutput)
-
-    Return bmpCode
+    Return bwQrCode.Write(bmOutput)
 
   End Function
 

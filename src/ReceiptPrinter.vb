@@ -271,9 +271,7 @@ Public Class ReceiptPrinter
 
       Dim rfArea As RectangleF = pd.DefaultPageSettings.PrintableArea
       If rfArea.IsEmpty Then rfArea = New RectangleF(0, 0, pd.DefaultPageSettings.PaperSize.Width, pd.DefaultPageSettings.PaperSize.Height)
-      Dim rRet As New RectangleF(rfArea.X * fX, rfArea.Y * fY, rfArea.Width * fX, rfArea.Height * fY)
-
-      Return rRet
+      Return New RectangleF(rfArea.X * fX, rfArea.Y * fY, rfArea.Width * fX, rfArea.Height * fY)
     End Using
   End Function
 #End Region

@@ -836,8 +836,7 @@ Public Class RennoVelLayout
 				qrOptions.Width = bmMatrix.Width
 				qrOptions.Height = bmMatrix.Height
 			End If
-			Dim bmQrCode As Bitmap = qrWriter.Write(bmMatrix)
-			Return bmQrCode
+			Return qrWriter.Write(bmMatrix)
 		End Function
 	End Class
 
@@ -971,9 +970,7 @@ Public Class RennoVelLayout
 		End Function
 
 		Private Sub DrawBorders(gGraphics As Graphics, lpParams As LayoutParams, lstCellX As List(Of Single), lstCellWidth As List(Of Single), sngElementHeight As Single)
-			Dim lpNewParams As LayoutParams = BeginElement(lpParams)
 			Dim sngX As Single, sngY As Single, sngWidth As Single, sngHeight As Single
-			Dim sngBorderX As Integer
 			For intCount As Integer = 0 To m_lstCells.Count - 1
 				Dim lcCell As LayoutGridCell = m_lstCells(intCount)
 				sngX = lstCellX(intCount) + lcCell.MarginLeft.GetSize(lpParams)
@@ -986,7 +983,6 @@ Public Class RennoVelLayout
 				' overlap into a single line.
 				sngWidth = lstCellWidth(intCount) - (lcCell.MarginLeft.GetSize(lpParams) + lcCell.MarginRight.GetSize(lpParams)) + If(intCount < m_lstCells.Count - 1, 1, 0)
 				DrawBorder(gGraphics, New Rectangle(sngX, sngY, sngWidth, sngHeight), lcCell.Border)
-				sngBorderX = CInt(sngBorderX + sngWidth)
 			Next
 		End Sub
 

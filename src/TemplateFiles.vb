@@ -84,7 +84,6 @@ Public Class TemplateFiles
     ''' case-insensitively.
     ''' </summary>
     Public Shared Function FileExists(ByVal strFile As String) As Boolean
-        Dim asfFiles As New List(Of String)
         Dim strFilename As String, strResource As String, iPos As Integer
 
         If Directory.Exists(TemplateGlobalPath) Then

@@ -208,13 +208,11 @@ Public Class clsXsltExtensions
     Private Function CreateLapStream(strCode As String) As MemoryStream
         Dim ms As MemoryStream = New MemoryStream()
         Dim bText As Byte()
-        Dim intLen As Integer
 
         ' Characters outside ASCII become '?' in the attached file.
         bText = Encoding.ASCII.GetBytes(strCode)
-        intLen = bText.Length
 
-        ms.Write(bText, 0, intLen)
+        ms.Write(bText, 0, bText.Length)
 
         ms.Position = 0
 

@@ -860,8 +860,7 @@ Public Class frmTender
         'The state will change from pending only when the customer scans the barcode
         Public Function GetOrderStatus(moorOrder As MerchantOrdersOrderResponse) As String
             InvokeOnMainThread(New NoArgsDelegate(Sub() m_tTenderForm.ShowComms("Getting transaction status." & vbNewLine & "Please wait...", "Requesting status...")))
-            Dim strState As String = LAWebService.GetOrderStatus(moorOrder, m_asAccount.AuthToken)
-            Return strState
+            Return LAWebService.GetOrderStatus(moorOrder, m_asAccount.AuthToken)
         End Function
 
         'This procedure will cancel the order on the server and update the voucher on the customers phone to show that it has been cancelled and is invalid for use.
