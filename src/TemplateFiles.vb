@@ -6,7 +6,7 @@ Imports System.IO, System.Reflection
 ''' </summary>
 Public Class TemplateFiles
 
-    'zone store files from most important to least important, first match wins
+    ' Template locations, from most important to least important; the first match wins
     Private Shared ms_strTemplateGlobalPath As String
     Private Shared ReadOnly Property TemplateGlobalPath() As String
         Get

@@ -282,7 +282,7 @@ Public Class frmLogin
                 ' and store are kept only on this form.
                 modMain.Settings.StoreMultiplier = loginresult.Merchant.resource.store_multiplier
 
-                'save the new store multipier to the settings
+                'save the new store multiplier to the settings
                 modMain.Settings.SaveSettings()
 
                 ClearLoginStatus()

@@ -155,7 +155,7 @@ Public Class frmTender
             End Try
         End If
 
-        'Retrieve and check the rennovel achount balance
+        'Retrieve and check the Rennovel account balance
         Do
             ' The loop ends only on success or when the operator picks Cancel. strError carries
             ' the message of the last failure into the prompt.
@@ -826,7 +826,7 @@ Public Class frmTender
             ' other than "pending", compared without regard to case, is treated as a rejection.
             ' Both throw, so the caller's retry prompt shows the message.
             If (morResponse IsNot Nothing AndAlso morResponse.order IsNot Nothing AndAlso morResponse.order.state IsNot Nothing) Then
-                'Error on the state is thrown if it is not processed correctlt
+                'Error on the state is thrown if it is not processed correctly
                 If (morResponse.order.state.ToLower <> "pending") Then
                     Throw New Exception("Rennovel rejected our tender request.")
                 End If
@@ -1034,7 +1034,7 @@ Public Class frmTender
             Return m_qrQrResult
         End Function
 
-        'ShowTransactionComplete displays the complete or incomplete screen on the form succeding in showing a successful message or not. This is user feedback
+        'ShowTransactionComplete displays the complete or incomplete screen on the form, showing whether it succeeded or not. This is user feedback
         Public Sub ShowTransactionComplete(strCaption As String, strBody As String, blnSuccess As Boolean)
             InvokeOnMainThread(New NoArgsDelegate(Sub() m_tTenderForm.ShowComplete(strCaption, strBody, blnSuccess)))
             ' Blocks until the operator presses Close on the completion screen.
