@@ -115,7 +115,7 @@ Public Class LoadingAnimation
     End Sub
 
     Private Sub UpdateBackBuffer()
-        Dim m As Matrix
+        Dim mxTransform As Matrix
         ' Resets the step after NumBars has been lowered below it.
         If m_intAnimationStep > m_intNumBars Then m_intAnimationStep = 0
         Dim intStep As Integer
@@ -144,16 +144,16 @@ Public Class LoadingAnimation
                 For intStep = 0 To m_intNumBars - 1
                     ' Alpha rises with the bar index to make a fading tail. With 12 bars, bar 0
                     ' gets alpha 0 (invisible) and bar 11 gets 233.
-                    Using s As New SolidBrush(Color.FromArgb(CInt(Int(CSng(intStep) / CSng(m_intNumBars) * 255.0!)), ForeColor))
+                    Using sbBar As New SolidBrush(Color.FromArgb(CInt(Int(CSng(intStep) / CSng(m_intNumBars) * 255.0!)), ForeColor))
                         ' Maps the square (-1,-1)-(1,1) onto the whole bitmap, so a control that
                         ' is not square stretches the spinner into an ellipse.
-                        m = New Matrix(New RectangleF(-1.0!, -1.0!, 2.0!, 2.0!), New PointF() {New PointF(0.0!, 0.0!), New PointF(m_bBackBuffer.Width, 0.0!), New PointF(0.0!, m_bBackBuffer.Height)})
+                        mxTransform = New Matrix(New RectangleF(-1.0!, -1.0!, 2.0!, 2.0!), New PointF() {New PointF(0.0!, 0.0!), New PointF(m_bBackBuffer.Width, 0.0!), New PointF(0.0!, m_bBackBuffer.Height)})
                         ' Bars are spaced 360/NumBars apart and all advance one slot per tick.
                         ' With 12 bars at step 2, bar 3 sits at 90 + 60 = 150 degrees.
-                        m.Rotate(CSng(intStep) / CSng(m_intNumBars) * 360.0! + CSng(m_intAnimationStep) / CSng(m_intNumBars) * 360.0!)
-                        g.Transform = m
-                        m.Dispose()
-                        g.FillPath(s, pBarShape)
+                        mxTransform.Rotate(CSng(intStep) / CSng(m_intNumBars) * 360.0! + CSng(m_intAnimationStep) / CSng(m_intNumBars) * 360.0!)
+                        g.Transform = mxTransform
+                        mxTransform.Dispose()
+                        g.FillPath(sbBar, pBarShape)
                     End Using
                 Next intStep
             End Using

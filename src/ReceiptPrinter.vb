@@ -435,15 +435,15 @@ Public Class ReceiptPrinter
   ''' print nothing.
   ''' </summary>
   Public Shared Sub PrintBitmap(ByVal rpdDevice As ReceiptPrinterDevice, ByVal bBitmap As Bitmap)
-    Using b As Bitmap = ThresholdBitmap(bBitmap)
+    Using bThreshold As Bitmap = ThresholdBitmap(bBitmap)
       If TypeOf rpdDevice Is ReceiptPrinterDeviceOpos Then
-        PrintBitmapOpos(rpdDevice, b)
+        PrintBitmapOpos(rpdDevice, bThreshold)
       ElseIf TypeOf rpdDevice Is ReceiptPrinterDeviceWindows Then
-        PrintBitmapWindows(rpdDevice, b)
+        PrintBitmapWindows(rpdDevice, bThreshold)
       ElseIf TypeOf rpdDevice Is ReceiptPrinterDeviceRaw Then
-        PrintBitmapRaw(rpdDevice, b)
+        PrintBitmapRaw(rpdDevice, bThreshold)
       ElseIf TypeOf rpdDevice Is ReceiptPrinterDeviceDirect Then
-        PrintBitmapDirect(b)
+        PrintBitmapDirect(bThreshold)
       End If
     End Using
   End Sub

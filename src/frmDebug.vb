@@ -217,29 +217,29 @@ Public Class frmDebug
     End Sub
 
     Private Function GetPrintWidth() As Integer
-        Dim p As ReceiptPrinter.ReceiptPrinterDevice = ReceiptPrinter.GetPrinter(Settings.PrinterName, Settings.PrinterType)
-        Return ReceiptPrinter.GetPrinterWidthPixels(p)
+        Dim rpdPrinter As ReceiptPrinter.ReceiptPrinterDevice = ReceiptPrinter.GetPrinter(Settings.PrinterName, Settings.PrinterType)
+        Return ReceiptPrinter.GetPrinterWidthPixels(rpdPrinter)
     End Function
 
     Public Sub PrintEarnVoucherV2()
         ' When no printer matches the configured name and type, nothing is printed and no message
         ' is shown.
-        Dim p As ReceiptPrinter.ReceiptPrinterDevice = ReceiptPrinter.GetPrinter(Settings.PrinterName, Settings.PrinterType)
-        If p IsNot Nothing Then
+        Dim rpdPrinter As ReceiptPrinter.ReceiptPrinterDevice = ReceiptPrinter.GetPrinter(Settings.PrinterName, Settings.PrinterType)
+        If rpdPrinter IsNot Nothing Then
             Dim lyaEarn As New RennoVelLayout("VoucherEarnV2.xml")
             ' The Using block disposes the rendered bitmap once PrintBitmap returns.
-            Using bmpVoucher As Bitmap = lyaEarn.Render(ReceiptPrinter.GetPrinterWidthPixels(p), RennoVelLayout.GetDataFromTransaction(Transaction.SampleTransaction, m_asAccount.StoreName))
-                ReceiptPrinter.PrintBitmap(p, bmpVoucher)
+            Using bmpVoucher As Bitmap = lyaEarn.Render(ReceiptPrinter.GetPrinterWidthPixels(rpdPrinter), RennoVelLayout.GetDataFromTransaction(Transaction.SampleTransaction, m_asAccount.StoreName))
+                ReceiptPrinter.PrintBitmap(rpdPrinter, bmpVoucher)
             End Using
         End If
     End Sub
 
     Public Sub PrintSpendVoucherV2()
-        Dim p As ReceiptPrinter.ReceiptPrinterDevice = ReceiptPrinter.GetPrinter(Settings.PrinterName, Settings.PrinterType)
-        If p IsNot Nothing Then
+        Dim rpdPrinter As ReceiptPrinter.ReceiptPrinterDevice = ReceiptPrinter.GetPrinter(Settings.PrinterName, Settings.PrinterType)
+        If rpdPrinter IsNot Nothing Then
             Dim lyaSpend As New RennoVelLayout("VoucherSpendV2.xml")
-            Using bmpVoucher As Bitmap = lyaSpend.Render(ReceiptPrinter.GetPrinterWidthPixels(p), RennoVelLayout.GetDataFromTransaction(Transaction.SampleTransaction, m_asAccount.StoreName))
-                ReceiptPrinter.PrintBitmap(p, bmpVoucher)
+            Using bmpVoucher As Bitmap = lyaSpend.Render(ReceiptPrinter.GetPrinterWidthPixels(rpdPrinter), RennoVelLayout.GetDataFromTransaction(Transaction.SampleTransaction, m_asAccount.StoreName))
+                ReceiptPrinter.PrintBitmap(rpdPrinter, bmpVoucher)
             End Using
         End If
     End Sub

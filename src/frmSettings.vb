@@ -130,8 +130,8 @@ Public Class frmSettings
             Else
                 intPrinterWidthPixels = ReceiptPrinter.GetPrinterWidthPixels(cbPrinter.SelectedItem)
             End If
-            Dim llay As New RennoVelLayout("VoucherEarnV2.xml")
-            Using bmp As Bitmap = llay.Render(intPrinterWidthPixels, RennoVelLayout.GetDataFromTransaction(Transaction.SampleTransaction, "My Store Name"))
+            Dim lalLayout As New RennoVelLayout("VoucherEarnV2.xml")
+            Using bmp As Bitmap = lalLayout.Render(intPrinterWidthPixels, RennoVelLayout.GetDataFromTransaction(Transaction.SampleTransaction, "My Store Name"))
                 If TypeOf (cbPrinter.SelectedItem) Is ReceiptPrinter.ReceiptPrinterDeviceDirect Then
                     ' The serial parameters come from the unsaved members, so a test reflects the
                     ' Settings... dialog before OK.
