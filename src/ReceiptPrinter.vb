@@ -162,8 +162,7 @@ Public Class ReceiptPrinter
         ' not come from the page.
         rManual = New Rectangle(Settings.PrinterPaperLeft, Settings.PrinterPaperTop, Settings.PrinterPaperWidth, 10000)
       Else
-        Dim rfArea As RectangleF = Me.DefaultPageSettings.PrintableArea
-        If rfArea.IsEmpty Then rfArea = New RectangleF(0, 0, Me.DefaultPageSettings.PaperSize.Width, Me.DefaultPageSettings.PaperSize.Height)
+        Dim rfArea As RectangleF = GetPrintableArea(Me.DefaultPageSettings)
         rManual = New Rectangle(rfArea.X, rfArea.Y, rfArea.Width, rfArea.Height)
       End If
 
@@ -241,6 +240,14 @@ Public Class ReceiptPrinter
   End Function
 
   ''' <summary>
+  ''' The page's printable area, or the whole paper where Mono leaves PrintableArea empty.
+  ''' </summary>
+  Private Shared Function GetPrintableArea(psPage As PageSettings) As RectangleF
+    If psPage.PrintableArea.IsEmpty Then Return New RectangleF(0, 0, psPage.PaperSize.Width, psPage.PaperSize.Height)
+    Return psPage.PrintableArea
+  End Function
+
+  ''' <summary>
   ''' Converts PrintableArea from hundredths of an inch to printer dots at the highest resolution.
   ''' Example: 300 dpi gives a factor of 3, so a 2.8 inch width (280) becomes 840.
   ''' </summary>
@@ -269,8 +276,7 @@ Public Class ReceiptPrinter
         fY = 0.72
       End If
 
-      Dim rfArea As RectangleF = pd.DefaultPageSettings.PrintableArea
-      If rfArea.IsEmpty Then rfArea = New RectangleF(0, 0, pd.DefaultPageSettings.PaperSize.Width, pd.DefaultPageSettings.PaperSize.Height)
+      Dim rfArea As RectangleF = GetPrintableArea(pd.DefaultPageSettings)
       Return New RectangleF(rfArea.X * fX, rfArea.Y * fY, rfArea.Width * fX, rfArea.Height * fY)
     End Using
   End Function
@@ -408,8 +414,7 @@ Public Class ReceiptPrinter
                                                     Select prRes = CType(pr, PrinterResolution)
                                                     Order By prRes.X Descending,
                                              prRes.Y Descending Select prRes).FirstOrDefault
-        Dim rfArea As RectangleF = dDoc.DefaultPageSettings.PrintableArea
-        If rfArea.IsEmpty Then rfArea = New RectangleF(0, 0, dDoc.DefaultPageSettings.PaperSize.Width, dDoc.DefaultPageSettings.PaperSize.Height)
+        Dim rfArea As RectangleF = GetPrintableArea(dDoc.DefaultPageSettings)
 
         If prHighest IsNot Nothing Then
           If ENABLE_HALF_SIZE Then
