@@ -24,13 +24,13 @@ Public Class frmSettingsAccounts
         End If
 
         ' Mono's ListBox keeps its selected index when rebound to a shorter list, so the selection
-        ' is cleared before the account is removed.
+        ' is cleared before the account is removed, and an emptied list is left unbound.
         Dim asAccount As AccountSettings = DirectCast(lbAccounts.SelectedItem, AccountSettings)
         lbAccounts.ClearSelected()
         Settings.Accounts.Remove(asAccount)
         Settings.SaveSettings()
         lbAccounts.DataSource = Nothing
-        lbAccounts.DataSource = Settings.Accounts
+        If Settings.Accounts.Count > 0 Then lbAccounts.DataSource = Settings.Accounts
     End Sub
 
     Private Sub lbAccounts_SelectedIndexChanged(sender As Object, e As EventArgs) Handles lbAccounts.SelectedIndexChanged

@@ -138,6 +138,13 @@ Public Class SettingsFormTests
             Assert.Equal("other@example.com", Settings.Accounts.Single().UserName)
             Assert.Equal(1, fAccounts.lbAccounts.Items.Count)
             Assert.DoesNotContain(StandIn.Email, File.ReadAllText(clsSettings.SettingsFile))
+
+            fAccounts.lbAccounts.SelectedIndex = 0
+            Ui.ClickOn(fAccounts.butDelete)
+            Assert.Empty(Settings.Accounts)
+            Assert.Equal(0, fAccounts.lbAccounts.Items.Count)
+            Assert.False(fAccounts.butDelete.Enabled)
+            Assert.DoesNotContain("<UserName>", File.ReadAllText(clsSettings.SettingsFile))
         End Using
     End Sub
 
