@@ -453,11 +453,17 @@ Public Class ReceiptPrinter
     End Using
   End Sub
 
-  ''' <summary>
-  ''' The temp file exists because PosPrinter.PrintBitmap takes a file name, not an image. Nothing
-  ''' prints unless CapRecBitmap is set.
-  ''' </summary>
   Public Shared Sub PrintBitmapOpos(rpdoDevice As ReceiptPrinterDeviceOpos, bBitmap As Bitmap)
+    PrintBitmapFileOpos(rpdoDevice, (Rnd() * 1000000).ToString & ".bmp", Sub(ppPrinter, strFile) bBitmap.Save(strFile, System.Drawing.Imaging.ImageFormat.Bmp))
+  End Sub
+
+  ''' <summary>
+  ''' The OPOS print sequence of PrintBitmapOpos and PrintOpos: dlgSave writes the bitmap to the
+  ''' temp file strFileName, which is printed and deleted. The temp file exists because
+  ''' PosPrinter.PrintBitmap takes a file name, not an image. Nothing prints unless CapRecBitmap is
+  ''' set.
+  ''' </summary>
+  Private Shared Sub PrintBitmapFileOpos(rpdoDevice As ReceiptPrinterDeviceOpos, strFileName As String, dlgSave As Action(Of PosPrinter, String))
     Dim ppPrinter As PosPrinter = InternalGetPrinterOpos(rpdoDevice)
 
     If Not ppPrinter Is Nothing Then
@@ -473,10 +479,10 @@ Public Class ReceiptPrinter
             Directory.CreateDirectory(strTempDirectory)
           End If
 
-          strTempDirectory = Path.Combine(strTempDirectory, (Rnd() * 1000000).ToString & ".bmp")
+          strTempDirectory = Path.Combine(strTempDirectory, strFileName)
 
           Try
-            bBitmap.Save(strTempDirectory, System.Drawing.Imaging.ImageFormat.Bmp)
+            dlgSave(ppPrinter, strTempDirectory)
 
             ' Passing RecLineWidth scales the image to the full receipt line, centred.
             ppPrinter.PrintBitmap(PrinterStation.Receipt, strTempDirectory, ppPrinter.RecLineWidth, PosPrinter.PrinterBitmapCenter)
@@ -577,51 +583,14 @@ Public Class ReceiptPrinter
   End Sub
 
   Public Shared Sub PrintOpos(rpdoDevice As ReceiptPrinterDeviceOpos, strToken As String, tmeTenderMode As TenderModeEnum, decTender As Decimal, decPoints As Decimal)
-    Dim ppPrinter As PosPrinter = InternalGetPrinterOpos(rpdoDevice)
-
-    If Not ppPrinter Is Nothing Then
-      ppPrinter.Open()
-      Try
-        ppPrinter.Claim(1000)
-        ppPrinter.DeviceEnabled = True
-
-        If ppPrinter.CapRecBitmap Then
-          Dim strTempDirectory As String = Path.Combine(Path.GetTempPath, "Rennovel")
-
-          If Not Directory.Exists(strTempDirectory) Then
-            Directory.CreateDirectory(strTempDirectory)
-          End If
-
-          ' The token becomes the file name, so it must contain only characters valid in a file
-          ' name.
-          strTempDirectory = Path.Combine(strTempDirectory, strToken & ".bmp")
-
-          Try
-            ' Rendered at RecLineWidth, so PrintBitmap below needs no scaling.
-            Using bBitmap As Bitmap = ReceiptFormat.RenderReceiptBitmap(ppPrinter.RecLineWidth, strToken, tmeTenderMode, decTender, decPoints, False)
-              bBitmap.Save(strTempDirectory, System.Drawing.Imaging.ImageFormat.Bmp)
-            End Using
-
-            ppPrinter.PrintBitmap(PrinterStation.Receipt, strTempDirectory, ppPrinter.RecLineWidth, PosPrinter.PrinterBitmapCenter)
-
-            If ppPrinter.CapRecPaperCut Then
-              For iLine = 0 To (ppPrinter.RecLinesToPaperCut - 1)
-                ppPrinter.PrintNormal(PrinterStation.Receipt, vbCrLf)
-              Next
-
-              ppPrinter.CutPaper(95)
-            End If
-          Finally
-            File.Delete(strTempDirectory)
-          End Try
-        End If
-
-        ppPrinter.Release()
-      Finally
-        ' Close also releases a device that is still claimed.
-        ppPrinter.Close()
-      End Try
-    End If
+    ' The token becomes the file name, so it must contain only characters valid in a file name.
+    PrintBitmapFileOpos(rpdoDevice, strToken & ".bmp",
+                        Sub(ppPrinter, strFile)
+                          ' Rendered at RecLineWidth, so PrintBitmap needs no scaling.
+                          Using bBitmap As Bitmap = ReceiptFormat.RenderReceiptBitmap(ppPrinter.RecLineWidth, strToken, tmeTenderMode, decTender, decPoints, False)
+                            bBitmap.Save(strFile, System.Drawing.Imaging.ImageFormat.Bmp)
+                          End Using
+                        End Sub)
   End Sub
 
   Private Shared Sub PrintWindows(ByVal rpdwDevice As ReceiptPrinterDeviceWindows, ByVal strToken As String, ByVal tmeTenderMode As TenderModeEnum, ByVal decTenderAmount As Decimal, ByVal decPoints As Decimal)
