@@ -33,7 +33,7 @@ Public Class RawPrint
     '=========================================================================
     ' OPOS bitmap class.  This class is used to abstract low-level information
     ' about a bitmap, including the bitmap itself.
-    Private Class OposBitmap
+    Friend Class OposBitmap
         Public Width As Integer
         Public Height As Integer
         Public WidthBytes As Integer
@@ -132,8 +132,8 @@ Public Class RawPrint
     End Sub
 
     '-------------------------------------------------------------------------
-    ' GetBitmapData method is used to convert the bitmap to a formatted array.
-    Private Function GetBitmapData(ByVal bBitmap As Bitmap) As OposBitmap
+    ' GetBitmapData method is used to convert the bitmap to a formatted array. DirectPrint uses it too.
+    Friend Shared Function GetBitmapData(ByVal bBitmap As Bitmap) As OposBitmap
         Dim obData As New OposBitmap
         obData.Width = bBitmap.Width
         obData.Height = bBitmap.Height
@@ -230,8 +230,6 @@ Public Class DirectPrint
     '-------------------------------------------------------------------------
     ' Member variables
     ' ----------------
-    ' Constant for bitmap binary threshold, must be float.
-    Private Const BITMAP_BINARY_THRESHOLD As Single = 192
     ' This flag keeps track of whether Dispose() method has been called.
     Dim m_blnDisposed As Boolean
     ' The serial port we are working with
@@ -250,21 +248,12 @@ Public Class DirectPrint
     End Sub
 
     '-------------------------------------------------------------------------
-    ' OPOS bitmap class - holds a bitmap converted for printing
-    Private Class OposBitmap
-        Public Width As Integer
-        Public Height As Integer
-        Public WidthBytes As Integer
-        Public Bitmap As Byte()
-    End Class
-
-    '-------------------------------------------------------------------------
     ' Prints an image using the GS v 0 command. 
     ' 
     ' Param:
     ' bBitmap    a bitmap structure
     Public Sub PrintImage(ByVal bBitmap As Bitmap)
-        Dim obData As OposBitmap = GetBitmapData(bBitmap)
+        Dim obData As RawPrint.OposBitmap = RawPrint.GetBitmapData(bBitmap)
         ' This is the same GS v 0 header as the raw printer uses: width in bytes, height in
         ' dots, little-endian. The raster bytes must follow directly.
         Dim abyCmd As Byte() = New Byte() {29, 118, &H30, &H0, _
@@ -289,71 +278,6 @@ Public Class DirectPrint
         Dim abyCmd As Byte() = New Byte() {27, &H40}
         m_spPort.Write(abyCmd, 0, abyCmd.Length)
     End Sub
-
-    '-------------------------------------------------------------------------
-    ' Private methods
-    ' ---------------
-
-    '-------------------------------------------------------------------------
-    ' GetBitmapData method is used to convert the bitmap to a formatted array.
-    Private Function GetBitmapData(ByVal bBitmap As Bitmap) As OposBitmap
-        Dim obData As New OposBitmap
-        obData.Width = bBitmap.Width
-        obData.Height = bBitmap.Height
-        obData.WidthBytes = Int((bBitmap.Width + 7.0F) / 8.0F)
-        ReDim obData.Bitmap(obData.WidthBytes * obData.Height - 1)
-
-        ' Get the byte array from the image
-        Dim bmData As System.Drawing.Imaging.BitmapData
-        Dim arByteData() As Byte
-
-        ' As in RawPrint, rows are read at Stride because 24bpp rows are padded to four bytes.
-        bmData = bBitmap.LockBits(New Rectangle(0, 0, bBitmap.Width, bBitmap.Height), System.Drawing.Imaging.ImageLockMode.[ReadOnly], System.Drawing.Imaging.PixelFormat.Format24bppRgb)
-        ReDim arByteData(bmData.Height * bmData.Stride - 1)
-
-        ' Copy the data
-        Marshal.Copy(bmData.Scan0, arByteData, 0, arByteData.Length)
-
-        ' Loop through the array writing each print bit
-        Dim x, y As Integer
-        Dim intDataIndex As Integer = 0
-        Dim intBitMask As Integer = 128
-        Dim intPixelIndex As Integer
-        Dim sngChannelSum As Single
-
-        For y = 0 To bBitmap.Height - 1
-            intPixelIndex = y * bmData.Stride
-            For x = 0 To bBitmap.Width - 1
-                ' Converting the first byte to Single keeps the three-channel sum from
-                ' overflowing Byte.
-                sngChannelSum = CSng(arByteData(intPixelIndex)) + arByteData(intPixelIndex + 1) + arByteData(intPixelIndex + 2)
-                If (sngChannelSum / 3 < BITMAP_BINARY_THRESHOLD) Then
-                    ' Evaluates to dark so turn the bit on
-                    ' If they are > BITMAP_BINARY_THRESHOLD then don't print (no print = white) 
-                    obData.Bitmap(intDataIndex) = obData.Bitmap(intDataIndex) Or intBitMask
-                End If
-
-                intPixelIndex = intPixelIndex + 3
-
-                intBitMask = intBitMask >> 1
-                If (intBitMask = 0) Then 'We have read the buffer completely. So get the next.
-                    intBitMask = 128
-                    intDataIndex = intDataIndex + 1
-                End If
-            Next x
-
-            ' We have reached the end of the row, move to the next byte.
-            If (intBitMask < 128) Then
-                intBitMask = 128
-                intDataIndex = intDataIndex + 1
-            End If
-        Next y
-
-        bBitmap.UnlockBits(bmData)
-
-        Return obData
-
-    End Function
 
     Protected Overridable Sub Dispose(ByVal disposing As Boolean)
         If Not Me.m_blnDisposed Then
